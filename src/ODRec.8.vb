@@ -73,8 +73,8 @@ Partial Public Class ODRec
         Dim CurDur As Decimal = CType(AxWindowsMediaPlayer1.currentMedia.duration, Decimal)
         Dim CurDurTxt As String = AxWindowsMediaPlayer1.currentMedia.durationString
         ' Calcul des Xx de secondes
-        Dim TimeCentsOfSec As String = CStr(Int((CurrentPo - Int(CurrentPo)) * 10000))
-        Dim LengthCentsOfSec As String = CStr(Int((CurDur - Int(CurDur)) * 10000))
+        Dim TimeCentsOfSec As String = CStr(Int((CurrentPo - Int(CurrentPo)) * 1000))
+        Dim LengthCentsOfSec As String = CStr(Int((CurDur - Int(CurDur)) * 1000))
         ' Ajout éventuel de 0 devant la valeur
         If Len(TimeCentsOfSec) = 1 Then
             TimeCentsOfSec = "00" & TimeCentsOfSec

@@ -1,3 +1,4 @@
+Imports System.Globalization
 Imports System.Reflection
 
 ' One form at a time: the tests share the screen, the dialogs and Application.OpenForms.
@@ -25,8 +26,12 @@ Friend Module Driver
         Return file
     End Function
 
-    ''' <summary>Opens the window and loads a WAV through "Search", up to the tick that shows it.</summary>
+    ''' <summary>
+    ''' Opens the window and loads a WAV through "Search", up to the tick that shows it. Numbers
+    ''' the form writes follow the invariant culture.
+    ''' </summary>
     Function Loaded(seconds As Double) As ODRec
+        Threading.Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
         Dim form As New ODRec()
         form.Show()
         form.OpenFileDialog1.FileName = WriteWav(seconds)
@@ -36,7 +41,7 @@ Friend Module Driver
         Return form
     End Function
 
-    ''' <summary>Loads media, names the behaviours (a "+" ending checks Period) and validates.</summary>
+    ''' <summary>Loads media, names the behaviours (a "+" ending ticks Period) and validates.</summary>
     Function Validated(seconds As Double, ParamArray names As String()) As ODRec
         Dim form As ODRec = Loaded(seconds)
         Dim boxes As TextBox() = {form.TextBoxF1, form.TextBoxF2, form.TextBoxF3, form.TextBoxF4, form.TextBoxF5, form.TextBoxF6, form.TextBoxF7, form.TextBoxF8, form.TextBoxF9}
@@ -49,12 +54,35 @@ Friend Module Driver
         Return form
     End Function
 
-    ''' <summary>Presses a key at a position of the paused media, as the form's KeyDown gets it.</summary>
+    ''' <summary>Raises an event of a control as a user's action does, e.g. "OnClick" on a swatch.</summary>
+    Sub Raise(target As Control, method As String, e As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {e})
+    End Sub
+
+    ''' <summary>
+    ''' Presses a key at a position of the media, as the form's KeyDown gets it; the media stays
+    ''' there, paused, after a dialog that plays it again.
+    ''' </summary>
     Sub Press(form As ODRec, key As Keys, Optional at As Double = -1)
         If at >= 0 Then form.AxWindowsMediaPlayer1.Ctlcontrols.currentPosition = at
-        form.GetType().GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {New KeyEventArgs(key)})
-        If form.AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsPlaying Then form.AxWindowsMediaPlayer1.Ctlcontrols.pause()
+        Raise(form, "OnKeyDown", New KeyEventArgs(key))
+        form.AxWindowsMediaPlayer1.Ctlcontrols.pause()
     End Sub
+
+    ''' <summary>Presses keys at the positions that follow each of them.</summary>
+    Sub Press(form As ODRec, ParamArray presses As Object())
+        For i As Integer = 0 To presses.Length - 1 Step 2
+            Press(form, CType(presses(i), Keys), CDbl(presses(i + 1)))
+        Next
+    End Sub
+
+    ''' <summary>Saves through a button and its dialog into a new file, and reads it back.</summary>
+    Function Saved(button As Button, dialog As FileDialog, extension As String) As String()
+        dialog.FileName = TempFile(extension)
+        Answer("OK")
+        button.PerformClick()
+        Return IO.File.ReadAllLines(dialog.FileName)
+    End Function
 
     ''' <summary>
     ''' Answers the next dialog that opens with its button of that text; Mono's file dialogs and
@@ -86,8 +114,10 @@ Friend Module Driver
         Return Nothing
     End Function
 
+    ' Mono's message box paints its message, which only its field holds.
     Private Function Texts(parent As Control) As IEnumerable(Of String)
-        Dim all As New List(Of String) From {parent.Text}
+        Dim message As FieldInfo = parent.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim all As New List(Of String) From {parent.Text, message?.GetValue(parent)?.ToString()}
         For Each child As Control In parent.Controls
             all.AddRange(Texts(child))
         Next
