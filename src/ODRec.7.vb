@@ -141,7 +141,7 @@ Partial Public Class ODRec
                     ' (20, -1) gives 20;100, (5, -1) gives 10;100, (20, 60) gives 20;60, (20, 150)
                     ' gives 20;100, (5, 60) gives 10;60, (5, 150) gives 10;100, and (2, 8) gives
                     ' the out-of-sequence cells.
-                    If _F1_Array(k, 1) > _SeqStartNb And _F1_Array(k, 2) = -1 Then
+                    If _F1_Array(k, 1) > _SeqStartNb And _F1_Array(k, 1) < _SeqStopNb And _F1_Array(k, 2) = -1 Then
                         ' This is an open record that started inside the session, so it is written
                         ' as running until the session stop.
                         If TimeFrmtHH.Checked Then
@@ -223,7 +223,7 @@ Partial Public Class ODRec
                 If TextBoxF2.Text <> "" And CheckBoxF2.Checked = True Then
                     ' Categories 2 to 8 use the same branch order, clipping and marker text as
                     ' category 1. Only the array and the controls differ.
-                    If _F2_Array(k, 1) > _SeqStartNb And _F2_Array(k, 2) = -1 Then
+                    If _F2_Array(k, 1) > _SeqStartNb And _F2_Array(k, 1) < _SeqStopNb And _F2_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F2_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -281,7 +281,7 @@ Partial Public Class ODRec
                 'funct3' printed
                 If TextBoxF3.Text <> "" And CheckBoxF3.Checked = True Then
                     ' Same rules as category 1, applied to _F3_Array.
-                    If _F3_Array(k, 1) > _SeqStartNb And _F3_Array(k, 2) = -1 Then
+                    If _F3_Array(k, 1) > _SeqStartNb And _F3_Array(k, 1) < _SeqStopNb And _F3_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F3_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -339,7 +339,7 @@ Partial Public Class ODRec
                 'funct4' printed
                 If TextBoxF4.Text <> "" And CheckBoxF4.Checked = True Then
                     ' Same rules as category 1, applied to _F4_Array.
-                    If _F4_Array(k, 1) > _SeqStartNb And _F4_Array(k, 2) = -1 Then
+                    If _F4_Array(k, 1) > _SeqStartNb And _F4_Array(k, 1) < _SeqStopNb And _F4_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F4_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -397,7 +397,7 @@ Partial Public Class ODRec
                 'funct5' printed
                 If TextBoxF5.Text <> "" And CheckBoxF5.Checked = True Then
                     ' Same rules as category 1, applied to _F5_Array.
-                    If _F5_Array(k, 1) > _SeqStartNb And _F5_Array(k, 2) = -1 Then
+                    If _F5_Array(k, 1) > _SeqStartNb And _F5_Array(k, 1) < _SeqStopNb And _F5_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F5_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -455,7 +455,7 @@ Partial Public Class ODRec
                 'funct6' printed
                 If TextBoxF6.Text <> "" And CheckBoxF6.Checked = True Then
                     ' Same rules as category 1, applied to _F6_Array.
-                    If _F6_Array(k, 1) > _SeqStartNb And _F6_Array(k, 2) = -1 Then
+                    If _F6_Array(k, 1) > _SeqStartNb And _F6_Array(k, 1) < _SeqStopNb And _F6_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F6_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -513,7 +513,7 @@ Partial Public Class ODRec
                 'funct7' printed
                 If TextBoxF7.Text <> "" And CheckBoxF7.Checked = True Then
                     ' Same rules as category 1, applied to _F7_Array.
-                    If _F7_Array(k, 1) > _SeqStartNb And _F7_Array(k, 2) = -1 Then
+                    If _F7_Array(k, 1) > _SeqStartNb And _F7_Array(k, 1) < _SeqStopNb And _F7_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F7_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -571,7 +571,7 @@ Partial Public Class ODRec
                 'funct8' printed
                 If TextBoxF8.Text <> "" And CheckBoxF8.Checked = True Then
                     ' Same rules as category 1, applied to _F8_Array.
-                    If _F8_Array(k, 1) > _SeqStartNb And _F8_Array(k, 2) = -1 Then
+                    If _F8_Array(k, 1) > _SeqStartNb And _F8_Array(k, 1) < _SeqStopNb And _F8_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F8_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -630,7 +630,7 @@ Partial Public Class ODRec
                 If TextBoxF9.Text <> "" And CheckBoxF9.Checked = True Then
                     ' Category 9 clips times in the same way as category 1. Records outside the
                     ' session are written as two empty cells instead of the marker text.
-                    If _F9_Array(k, 1) > _SeqStartNb And _F9_Array(k, 2) = -1 Then
+                    If _F9_Array(k, 1) > _SeqStartNb And _F9_Array(k, 1) < _SeqStopNb And _F9_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F9_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
