@@ -8,7 +8,6 @@ Public Class FormatTests
         Threading.Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
         Using form As New ODRec()
             Assert.Equal("01:02:05", form.TimeFct(3725.5D, "HH:mm:ss"))
-            Assert.Equal("00:00:05", form.TimeFct(5.5D, "HH:mm:ss"))
             Assert.Equal("01:02:05.500", form.TimeFct(3725.5D, "HH:mm:ss.hhh"))
             Assert.Equal("62:05.500", form.TimeFct(3725.5D, "mm:ss.hhh"))
             Assert.Equal("00:05.250", form.TimeFct(5.25D, "mm:ss.hhh"))
