@@ -77,14 +77,18 @@ Partial Public Class ODRec
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F1_Array(CounterF1Overlap, 1) = _F1_Array(_counterF1Action, 1)
                             _F1_Array(CounterF1Overlap, 2) = CurrentPosDeci
-                            ' The withdrawn slot's start goes back to the element type's default.
-                            ' Stepping _counterF1Action back makes the next start reuse this slot.
+                            ' The withdrawn slot's start and stop go back to the element type's
+                            ' default, and its start line (kept in column 3) is cleared from _BDD.
+                            ' _counterLine steps back only when that line is the last one, so a
+                            ' line another key logged since is kept. Stepping _counterF1Action back
+                            ' makes the next start reuse this slot.
                             _F1_Array(_counterF1Action, 1) = Nothing
+                            _F1_Array(_counterF1Action, 2) = Nothing
+                            _BDD(_F1_Array(_counterF1Action, 3)) = Nothing
+                            If _F1_Array(_counterF1Action, 3) = _counterLine Then _counterLine = _counterLine - 1
                             _counterF1Action = _counterF1Action - 1
-                            ' Stepping _counterLine back makes the next logged line overwrite _BDD
-                            ' at the current index. Stepping _counterF1 back returns the count to
-                            ' even, so the next F1 press is read as a start.
-                            _counterLine = _counterLine - 1
+                            ' Stepping _counterF1 back returns the count to even, so the next F1
+                            ' press is read as a start.
                             _counterF1 = _counterF1 - 1
                             ' White means no interval is open for this key. PanelF1's colour means
                             ' one is open.
@@ -97,7 +101,9 @@ Partial Public Class ODRec
 
                     End If
 
-                ElseIf _F1_Array(_counterF1Action, 1) < _F1_Array(CounterF1Overlap, 1) And CurrentPosDeci > _F1_Array(CounterF1Overlap, 2) Then
+                ' A stop that wraps an earlier entry. Only the latest entry's -1 shows that an
+                ' interval is open, so a closed entry or a single event never asks this.
+                ElseIf _F1_Array(_counterF1Action, 1) < _F1_Array(CounterF1Overlap, 1) And CurrentPosDeci > _F1_Array(CounterF1Overlap, 2) And _F1_Array(_counterF1Action, 2) = -1 Then
                     AxWindowsMediaPlayer1.Ctlcontrols.pause()
                     Dim F1PreviousStartString As String = TimeFct(_F1_Array(CounterF1Overlap, 1), "HH:mm:ss.hhh")
                     Dim F1CurrentStartString As String = TimeFct(_F1_Array(_counterF1Action, 1), "HH:mm:ss.hhh")
@@ -109,8 +115,10 @@ Partial Public Class ODRec
                         _F1_Array(CounterF1Overlap, 1) = _F1_Array(_counterF1Action, 1)
                         _F1_Array(CounterF1Overlap, 2) = CurrentPosDeci
                         _F1_Array(_counterF1Action, 1) = Nothing
+                        _F1_Array(_counterF1Action, 2) = Nothing
+                        _BDD(_F1_Array(_counterF1Action, 3)) = Nothing
+                        If _F1_Array(_counterF1Action, 3) = _counterLine Then _counterLine = _counterLine - 1
                         _counterF1Action = _counterF1Action - 1
-                        _counterLine = _counterLine - 1
                         _counterF1 = _counterF1 - 1
                         Me.TextBoxF1.BackColor = System.Drawing.Color.White
                     End If
@@ -152,6 +160,7 @@ Partial Public Class ODRec
                     ' -1 marks the interval as still open. No position is below -1, so the first
                     ' overlap test never matches this entry until its stop is written.
                     _F1_Array(_counterF1Action, 2) = -1
+                    _F1_Array(_counterF1Action, 3) = _counterLine
 
                     Behavior = Behavior + " [Start]"
                     Me.TextBoxF1.BackColor = Me.PanelF1.BackColor
@@ -244,10 +253,12 @@ Partial Public Class ODRec
                             _F2_Array(CounterF2Overlap, 1) = _F2_Array(_counterF2Action, 1)
                             _F2_Array(CounterF2Overlap, 2) = CurrentPosDeci
                             _F2_Array(_counterF2Action, 1) = Nothing
-                            ' Withdrawing the open F2 entry steps back all three counters, so the
-                            ' next F2 press is a start.
+                            _F2_Array(_counterF2Action, 2) = Nothing
+                            _BDD(_F2_Array(_counterF2Action, 3)) = Nothing
+                            If _F2_Array(_counterF2Action, 3) = _counterLine Then _counterLine = _counterLine - 1
+                            ' Withdrawing the open F2 entry clears its start line and steps back its
+                            ' counters, so the next F2 press is a start.
                             _counterF2Action = _counterF2Action - 1
-                            _counterLine = _counterLine - 1
                             _counterF2 = _counterF2 - 1
                             Me.TextBoxF2.BackColor = System.Drawing.Color.White
                         End If
@@ -257,7 +268,7 @@ Partial Public Class ODRec
 
                     End If
 
-                ElseIf _F2_Array(_counterF2Action, 1) < _F2_Array(CounterF2Overlap, 1) And CurrentPosDeci > _F2_Array(CounterF2Overlap, 2) Then
+                ElseIf _F2_Array(_counterF2Action, 1) < _F2_Array(CounterF2Overlap, 1) And CurrentPosDeci > _F2_Array(CounterF2Overlap, 2) And _F2_Array(_counterF2Action, 2) = -1 Then
                     AxWindowsMediaPlayer1.Ctlcontrols.pause()
                     Dim F2PreviousStartString As String = TimeFct(_F2_Array(CounterF2Overlap, 1), "HH:mm:ss.hhh")
                     Dim F2CurrentStartString As String = TimeFct(_F2_Array(_counterF2Action, 1), "HH:mm:ss.hhh")
@@ -269,8 +280,10 @@ Partial Public Class ODRec
                         _F2_Array(CounterF2Overlap, 1) = _F2_Array(_counterF2Action, 1)
                         _F2_Array(CounterF2Overlap, 2) = CurrentPosDeci
                         _F2_Array(_counterF2Action, 1) = Nothing
+                        _F2_Array(_counterF2Action, 2) = Nothing
+                        _BDD(_F2_Array(_counterF2Action, 3)) = Nothing
+                        If _F2_Array(_counterF2Action, 3) = _counterLine Then _counterLine = _counterLine - 1
                         _counterF2Action = _counterF2Action - 1
-                        _counterLine = _counterLine - 1
                         _counterF2 = _counterF2 - 1
                         Me.TextBoxF2.BackColor = System.Drawing.Color.White
                     End If
@@ -300,6 +313,7 @@ Partial Public Class ODRec
 
                     _F2_Array(_counterF2Action, 1) = CurrentPosDeci
                     _F2_Array(_counterF2Action, 2) = -1
+                    _F2_Array(_counterF2Action, 3) = _counterLine
 
                     Behavior = Behavior + " [Start]"
                     Me.TextBoxF2.BackColor = Me.PanelF2.BackColor
@@ -381,10 +395,12 @@ Partial Public Class ODRec
                             _F3_Array(CounterF3Overlap, 1) = _F3_Array(_counterF3Action, 1)
                             _F3_Array(CounterF3Overlap, 2) = CurrentPosDeci
                             _F3_Array(_counterF3Action, 1) = Nothing
-                            ' Withdrawing the open F3 entry steps back all three counters, so the
-                            ' next F3 press is a start.
+                            _F3_Array(_counterF3Action, 2) = Nothing
+                            _BDD(_F3_Array(_counterF3Action, 3)) = Nothing
+                            If _F3_Array(_counterF3Action, 3) = _counterLine Then _counterLine = _counterLine - 1
+                            ' Withdrawing the open F3 entry clears its start line and steps back its
+                            ' counters, so the next F3 press is a start.
                             _counterF3Action = _counterF3Action - 1
-                            _counterLine = _counterLine - 1
                             _counterF3 = _counterF3 - 1
                             Me.TextBoxF3.BackColor = System.Drawing.Color.White
                         End If
@@ -394,7 +410,7 @@ Partial Public Class ODRec
 
                     End If
 
-                ElseIf _F3_Array(_counterF3Action, 1) < _F3_Array(CounterF3Overlap, 1) And CurrentPosDeci > _F3_Array(CounterF3Overlap, 2) Then
+                ElseIf _F3_Array(_counterF3Action, 1) < _F3_Array(CounterF3Overlap, 1) And CurrentPosDeci > _F3_Array(CounterF3Overlap, 2) And _F3_Array(_counterF3Action, 2) = -1 Then
                     AxWindowsMediaPlayer1.Ctlcontrols.pause()
                     Dim F3PreviousStartString As String = TimeFct(_F3_Array(CounterF3Overlap, 1), "HH:mm:ss.hhh")
                     Dim F3CurrentStartString As String = TimeFct(_F3_Array(_counterF3Action, 1), "HH:mm:ss.hhh")
@@ -406,8 +422,10 @@ Partial Public Class ODRec
                         _F3_Array(CounterF3Overlap, 1) = _F3_Array(_counterF3Action, 1)
                         _F3_Array(CounterF3Overlap, 2) = CurrentPosDeci
                         _F3_Array(_counterF3Action, 1) = Nothing
+                        _F3_Array(_counterF3Action, 2) = Nothing
+                        _BDD(_F3_Array(_counterF3Action, 3)) = Nothing
+                        If _F3_Array(_counterF3Action, 3) = _counterLine Then _counterLine = _counterLine - 1
                         _counterF3Action = _counterF3Action - 1
-                        _counterLine = _counterLine - 1
                         _counterF3 = _counterF3 - 1
                         Me.TextBoxF3.BackColor = System.Drawing.Color.White
                     End If
@@ -437,6 +455,7 @@ Partial Public Class ODRec
 
                     _F3_Array(_counterF3Action, 1) = CurrentPosDeci
                     _F3_Array(_counterF3Action, 2) = -1
+                    _F3_Array(_counterF3Action, 3) = _counterLine
 
                     Behavior = Behavior + " [Start]"
                     Me.TextBoxF3.BackColor = Me.PanelF3.BackColor
@@ -518,10 +537,12 @@ Partial Public Class ODRec
                             _F4_Array(CounterF4Overlap, 1) = _F4_Array(_counterF4Action, 1)
                             _F4_Array(CounterF4Overlap, 2) = CurrentPosDeci
                             _F4_Array(_counterF4Action, 1) = Nothing
-                            ' Withdrawing the open F4 entry steps back all three counters, so the
-                            ' next F4 press is a start.
+                            _F4_Array(_counterF4Action, 2) = Nothing
+                            _BDD(_F4_Array(_counterF4Action, 3)) = Nothing
+                            If _F4_Array(_counterF4Action, 3) = _counterLine Then _counterLine = _counterLine - 1
+                            ' Withdrawing the open F4 entry clears its start line and steps back its
+                            ' counters, so the next F4 press is a start.
                             _counterF4Action = _counterF4Action - 1
-                            _counterLine = _counterLine - 1
                             _counterF4 = _counterF4 - 1
                             Me.TextBoxF4.BackColor = System.Drawing.Color.White
                         End If
@@ -531,7 +552,7 @@ Partial Public Class ODRec
 
                     End If
 
-                ElseIf _F4_Array(_counterF4Action, 1) < _F4_Array(CounterF4Overlap, 1) And CurrentPosDeci > _F4_Array(CounterF4Overlap, 2) Then
+                ElseIf _F4_Array(_counterF4Action, 1) < _F4_Array(CounterF4Overlap, 1) And CurrentPosDeci > _F4_Array(CounterF4Overlap, 2) And _F4_Array(_counterF4Action, 2) = -1 Then
                     AxWindowsMediaPlayer1.Ctlcontrols.pause()
                     Dim F4PreviousStartString As String = TimeFct(_F4_Array(CounterF4Overlap, 1), "HH:mm:ss.hhh")
                     Dim F4CurrentStartString As String = TimeFct(_F4_Array(_counterF4Action, 1), "HH:mm:ss.hhh")
@@ -543,8 +564,10 @@ Partial Public Class ODRec
                         _F4_Array(CounterF4Overlap, 1) = _F4_Array(_counterF4Action, 1)
                         _F4_Array(CounterF4Overlap, 2) = CurrentPosDeci
                         _F4_Array(_counterF4Action, 1) = Nothing
+                        _F4_Array(_counterF4Action, 2) = Nothing
+                        _BDD(_F4_Array(_counterF4Action, 3)) = Nothing
+                        If _F4_Array(_counterF4Action, 3) = _counterLine Then _counterLine = _counterLine - 1
                         _counterF4Action = _counterF4Action - 1
-                        _counterLine = _counterLine - 1
                         _counterF4 = _counterF4 - 1
                         Me.TextBoxF4.BackColor = System.Drawing.Color.White
                     End If
@@ -574,6 +597,7 @@ Partial Public Class ODRec
 
                     _F4_Array(_counterF4Action, 1) = CurrentPosDeci
                     _F4_Array(_counterF4Action, 2) = -1
+                    _F4_Array(_counterF4Action, 3) = _counterLine
 
                     Behavior = Behavior + " [Start]"
                     Me.TextBoxF4.BackColor = Me.PanelF4.BackColor
@@ -655,10 +679,12 @@ Partial Public Class ODRec
                             _F5_Array(CounterF5Overlap, 1) = _F5_Array(_counterF5Action, 1)
                             _F5_Array(CounterF5Overlap, 2) = CurrentPosDeci
                             _F5_Array(_counterF5Action, 1) = Nothing
-                            ' Withdrawing the open F5 entry steps back all three counters, so the
-                            ' next F5 press is a start.
+                            _F5_Array(_counterF5Action, 2) = Nothing
+                            _BDD(_F5_Array(_counterF5Action, 3)) = Nothing
+                            If _F5_Array(_counterF5Action, 3) = _counterLine Then _counterLine = _counterLine - 1
+                            ' Withdrawing the open F5 entry clears its start line and steps back its
+                            ' counters, so the next F5 press is a start.
                             _counterF5Action = _counterF5Action - 1
-                            _counterLine = _counterLine - 1
                             _counterF5 = _counterF5 - 1
                             Me.TextBoxF5.BackColor = System.Drawing.Color.White
                         End If
@@ -667,7 +693,7 @@ Partial Public Class ODRec
                         Exit Sub
                     End If
 
-                ElseIf _F5_Array(_counterF5Action, 1) < _F5_Array(CounterF5Overlap, 1) And CurrentPosDeci > _F5_Array(CounterF5Overlap, 2) Then
+                ElseIf _F5_Array(_counterF5Action, 1) < _F5_Array(CounterF5Overlap, 1) And CurrentPosDeci > _F5_Array(CounterF5Overlap, 2) And _F5_Array(_counterF5Action, 2) = -1 Then
                     AxWindowsMediaPlayer1.Ctlcontrols.pause()
                     Dim F5PreviousStartString As String = TimeFct(_F5_Array(CounterF5Overlap, 1), "HH:mm:ss.hhh")
                     Dim F5CurrentStartString As String = TimeFct(_F5_Array(_counterF5Action, 1), "HH:mm:ss.hhh")
@@ -679,8 +705,10 @@ Partial Public Class ODRec
                         _F5_Array(CounterF5Overlap, 1) = _F5_Array(_counterF5Action, 1)
                         _F5_Array(CounterF5Overlap, 2) = CurrentPosDeci
                         _F5_Array(_counterF5Action, 1) = Nothing
+                        _F5_Array(_counterF5Action, 2) = Nothing
+                        _BDD(_F5_Array(_counterF5Action, 3)) = Nothing
+                        If _F5_Array(_counterF5Action, 3) = _counterLine Then _counterLine = _counterLine - 1
                         _counterF5Action = _counterF5Action - 1
-                        _counterLine = _counterLine - 1
                         _counterF5 = _counterF5 - 1
                         Me.TextBoxF5.BackColor = System.Drawing.Color.White
                     End If
@@ -710,6 +738,7 @@ Partial Public Class ODRec
 
                     _F5_Array(_counterF5Action, 1) = CurrentPosDeci
                     _F5_Array(_counterF5Action, 2) = -1
+                    _F5_Array(_counterF5Action, 3) = _counterLine
 
                     Behavior = Behavior + " [Start]"
                     Me.TextBoxF5.BackColor = Me.PanelF5.BackColor
@@ -791,10 +820,12 @@ Partial Public Class ODRec
                             _F6_Array(CounterF6Overlap, 1) = _F6_Array(_counterF6Action, 1)
                             _F6_Array(CounterF6Overlap, 2) = CurrentPosDeci
                             _F6_Array(_counterF6Action, 1) = Nothing
-                            ' Withdrawing the open F6 entry steps back all three counters, so the
-                            ' next F6 press is a start.
+                            _F6_Array(_counterF6Action, 2) = Nothing
+                            _BDD(_F6_Array(_counterF6Action, 3)) = Nothing
+                            If _F6_Array(_counterF6Action, 3) = _counterLine Then _counterLine = _counterLine - 1
+                            ' Withdrawing the open F6 entry clears its start line and steps back its
+                            ' counters, so the next F6 press is a start.
                             _counterF6Action = _counterF6Action - 1
-                            _counterLine = _counterLine - 1
                             _counterF6 = _counterF6 - 1
                             Me.TextBoxF6.BackColor = System.Drawing.Color.White
                         End If
@@ -803,7 +834,7 @@ Partial Public Class ODRec
                         Exit Sub
                     End If
 
-                ElseIf _F6_Array(_counterF6Action, 1) < _F6_Array(CounterF6Overlap, 1) And CurrentPosDeci > _F6_Array(CounterF6Overlap, 2) Then
+                ElseIf _F6_Array(_counterF6Action, 1) < _F6_Array(CounterF6Overlap, 1) And CurrentPosDeci > _F6_Array(CounterF6Overlap, 2) And _F6_Array(_counterF6Action, 2) = -1 Then
                     AxWindowsMediaPlayer1.Ctlcontrols.pause()
                     Dim F6PreviousStartString As String = TimeFct(_F6_Array(CounterF6Overlap, 1), "HH:mm:ss.hhh")
                     Dim F6CurrentStartString As String = TimeFct(_F6_Array(_counterF6Action, 1), "HH:mm:ss.hhh")
@@ -815,8 +846,10 @@ Partial Public Class ODRec
                         _F6_Array(CounterF6Overlap, 1) = _F6_Array(_counterF6Action, 1)
                         _F6_Array(CounterF6Overlap, 2) = CurrentPosDeci
                         _F6_Array(_counterF6Action, 1) = Nothing
+                        _F6_Array(_counterF6Action, 2) = Nothing
+                        _BDD(_F6_Array(_counterF6Action, 3)) = Nothing
+                        If _F6_Array(_counterF6Action, 3) = _counterLine Then _counterLine = _counterLine - 1
                         _counterF6Action = _counterF6Action - 1
-                        _counterLine = _counterLine - 1
                         _counterF6 = _counterF6 - 1
                         Me.TextBoxF6.BackColor = System.Drawing.Color.White
                     End If
@@ -846,6 +879,7 @@ Partial Public Class ODRec
 
                     _F6_Array(_counterF6Action, 1) = CurrentPosDeci
                     _F6_Array(_counterF6Action, 2) = -1
+                    _F6_Array(_counterF6Action, 3) = _counterLine
 
                     Behavior = Behavior + " [Start]"
                     Me.TextBoxF6.BackColor = Me.PanelF6.BackColor
@@ -928,10 +962,12 @@ Partial Public Class ODRec
                             _F7_Array(CounterF7Overlap, 1) = _F7_Array(_counterF7Action, 1)
                             _F7_Array(CounterF7Overlap, 2) = CurrentPosDeci
                             _F7_Array(_counterF7Action, 1) = Nothing
-                            ' Withdrawing the open F7 entry steps back all three counters, so the
-                            ' next F7 press is a start.
+                            _F7_Array(_counterF7Action, 2) = Nothing
+                            _BDD(_F7_Array(_counterF7Action, 3)) = Nothing
+                            If _F7_Array(_counterF7Action, 3) = _counterLine Then _counterLine = _counterLine - 1
+                            ' Withdrawing the open F7 entry clears its start line and steps back its
+                            ' counters, so the next F7 press is a start.
                             _counterF7Action = _counterF7Action - 1
-                            _counterLine = _counterLine - 1
                             _counterF7 = _counterF7 - 1
                             Me.TextBoxF7.BackColor = System.Drawing.Color.White
                         End If
@@ -940,7 +976,7 @@ Partial Public Class ODRec
                         Exit Sub
                     End If
 
-                ElseIf _F7_Array(_counterF7Action, 1) < _F7_Array(CounterF7Overlap, 1) And CurrentPosDeci > _F7_Array(CounterF7Overlap, 2) Then
+                ElseIf _F7_Array(_counterF7Action, 1) < _F7_Array(CounterF7Overlap, 1) And CurrentPosDeci > _F7_Array(CounterF7Overlap, 2) And _F7_Array(_counterF7Action, 2) = -1 Then
                     AxWindowsMediaPlayer1.Ctlcontrols.pause()
                     Dim F7PreviousStartString As String = TimeFct(_F7_Array(CounterF7Overlap, 1), "HH:mm:ss.hhh")
                     Dim F7CurrentStartString As String = TimeFct(_F7_Array(_counterF7Action, 1), "HH:mm:ss.hhh")
@@ -952,8 +988,10 @@ Partial Public Class ODRec
                         _F7_Array(CounterF7Overlap, 1) = _F7_Array(_counterF7Action, 1)
                         _F7_Array(CounterF7Overlap, 2) = CurrentPosDeci
                         _F7_Array(_counterF7Action, 1) = Nothing
+                        _F7_Array(_counterF7Action, 2) = Nothing
+                        _BDD(_F7_Array(_counterF7Action, 3)) = Nothing
+                        If _F7_Array(_counterF7Action, 3) = _counterLine Then _counterLine = _counterLine - 1
                         _counterF7Action = _counterF7Action - 1
-                        _counterLine = _counterLine - 1
                         _counterF7 = _counterF7 - 1
                         Me.TextBoxF7.BackColor = System.Drawing.Color.White
                     End If
@@ -983,6 +1021,7 @@ Partial Public Class ODRec
 
                     _F7_Array(_counterF7Action, 1) = CurrentPosDeci
                     _F7_Array(_counterF7Action, 2) = -1
+                    _F7_Array(_counterF7Action, 3) = _counterLine
 
                     Behavior = Behavior + " [Start]"
                     Me.TextBoxF7.BackColor = Me.PanelF7.BackColor
@@ -1068,10 +1107,12 @@ Partial Public Class ODRec
                             _F8_Array(CounterF8Overlap, 1) = _F8_Array(_counterF8Action, 1)
                             _F8_Array(CounterF8Overlap, 2) = CurrentPosDeci
                             _F8_Array(_counterF8Action, 1) = Nothing
-                            ' Withdrawing the open F8 entry steps back all three counters, so the
-                            ' next F8 press is a start.
+                            _F8_Array(_counterF8Action, 2) = Nothing
+                            _BDD(_F8_Array(_counterF8Action, 3)) = Nothing
+                            If _F8_Array(_counterF8Action, 3) = _counterLine Then _counterLine = _counterLine - 1
+                            ' Withdrawing the open F8 entry clears its start line and steps back its
+                            ' counters, so the next F8 press is a start.
                             _counterF8Action = _counterF8Action - 1
-                            _counterLine = _counterLine - 1
                             _counterF8 = _counterF8 - 1
                             Me.TextBoxF8.BackColor = System.Drawing.Color.White
                         End If
@@ -1081,7 +1122,7 @@ Partial Public Class ODRec
 
                     End If
 
-                ElseIf _F8_Array(_counterF8Action, 1) < _F8_Array(CounterF8Overlap, 1) And CurrentPosDeci > _F8_Array(CounterF8Overlap, 2) Then
+                ElseIf _F8_Array(_counterF8Action, 1) < _F8_Array(CounterF8Overlap, 1) And CurrentPosDeci > _F8_Array(CounterF8Overlap, 2) And _F8_Array(_counterF8Action, 2) = -1 Then
                     AxWindowsMediaPlayer1.Ctlcontrols.pause()
                     Dim F8PreviousStartString As String = TimeFct(_F8_Array(CounterF8Overlap, 1), "HH:mm:ss.hhh")
                     Dim F8CurrentStartString As String = TimeFct(_F8_Array(_counterF8Action, 1), "HH:mm:ss.hhh")
@@ -1094,8 +1135,10 @@ Partial Public Class ODRec
                         _F8_Array(CounterF8Overlap, 1) = _F8_Array(_counterF8Action, 1)
                         _F8_Array(CounterF8Overlap, 2) = CurrentPosDeci
                         _F8_Array(_counterF8Action, 1) = Nothing
+                        _F8_Array(_counterF8Action, 2) = Nothing
+                        _BDD(_F8_Array(_counterF8Action, 3)) = Nothing
+                        If _F8_Array(_counterF8Action, 3) = _counterLine Then _counterLine = _counterLine - 1
                         _counterF8Action = _counterF8Action - 1
-                        _counterLine = _counterLine - 1
                         _counterF8 = _counterF8 - 1
                         Me.TextBoxF8.BackColor = System.Drawing.Color.White
                     End If
@@ -1124,6 +1167,7 @@ Partial Public Class ODRec
                     _F8_Array(_counterF8Action, 1) = CurrentPosDeci
                     ' 2nd time is -1 to confirme it is not yet completed (-1 doesn't exist)
                     _F8_Array(_counterF8Action, 2) = -1
+                    _F8_Array(_counterF8Action, 3) = _counterLine
                     ' At the end of the array writing :
                     Behavior = Behavior + " [Start]"
                     ' Display in colored box the status
@@ -1216,10 +1260,12 @@ Partial Public Class ODRec
                             _F9_Array(CounterF9Overlap, 1) = _F9_Array(_counterF9Action, 1)
                             _F9_Array(CounterF9Overlap, 2) = CurrentPosDeci
                             _F9_Array(_counterF9Action, 1) = Nothing
-                            ' Withdrawing the open F9 entry steps back all three counters, so the
-                            ' next F9 press is a start.
+                            _F9_Array(_counterF9Action, 2) = Nothing
+                            _BDD(_F9_Array(_counterF9Action, 3)) = Nothing
+                            If _F9_Array(_counterF9Action, 3) = _counterLine Then _counterLine = _counterLine - 1
+                            ' Withdrawing the open F9 entry clears its start line and steps back its
+                            ' counters, so the next F9 press is a start.
                             _counterF9Action = _counterF9Action - 1
-                            _counterLine = _counterLine - 1
                             _counterF9 = _counterF9 - 1
                             Me.TextBoxF9.BackColor = System.Drawing.Color.White
                         End If
@@ -1227,7 +1273,7 @@ Partial Public Class ODRec
                         AxWindowsMediaPlayer1.Ctlcontrols.play()
                         Exit Sub
                     End If
-                ElseIf _F9_Array(_counterF9Action, 1) < _F9_Array(CounterF9Overlap, 1) And CurrentPosDeci > _F9_Array(CounterF9Overlap, 2) Then
+                ElseIf _F9_Array(_counterF9Action, 1) < _F9_Array(CounterF9Overlap, 1) And CurrentPosDeci > _F9_Array(CounterF9Overlap, 2) And _F9_Array(_counterF9Action, 2) = -1 Then
                     AxWindowsMediaPlayer1.Ctlcontrols.pause()
                     Dim F9PreviousStartString As String = TimeFct(_F9_Array(CounterF9Overlap, 1), "HH:mm:ss.hhh")
                     Dim F9CurrentStartString As String = TimeFct(_F9_Array(_counterF9Action, 1), "HH:mm:ss.hhh")
@@ -1239,8 +1285,10 @@ Partial Public Class ODRec
                         _F9_Array(CounterF9Overlap, 1) = _F9_Array(_counterF9Action, 1)
                         _F9_Array(CounterF9Overlap, 2) = CurrentPosDeci
                         _F9_Array(_counterF9Action, 1) = Nothing
+                        _F9_Array(_counterF9Action, 2) = Nothing
+                        _BDD(_F9_Array(_counterF9Action, 3)) = Nothing
+                        If _F9_Array(_counterF9Action, 3) = _counterLine Then _counterLine = _counterLine - 1
                         _counterF9Action = _counterF9Action - 1
-                        _counterLine = _counterLine - 1
                         _counterF9 = _counterF9 - 1
                         Me.TextBoxF9.BackColor = System.Drawing.Color.White
                     End If
@@ -1269,6 +1317,7 @@ Partial Public Class ODRec
 
                     _F9_Array(_counterF9Action, 1) = CurrentPosDeci
                     _F9_Array(_counterF9Action, 2) = -1
+                    _F9_Array(_counterF9Action, 3) = _counterLine
 
                     Behavior = Behavior + " [Start]"
                     Me.TextBoxF9.BackColor = Me.PanelF9.BackColor

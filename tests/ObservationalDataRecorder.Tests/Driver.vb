@@ -87,12 +87,15 @@ Friend Module Driver
     ''' <summary>
     ''' Answers the next dialog that opens with its button of that text; Mono's file dialogs and
     ''' message boxes also answer OK or Yes through their AcceptButton. Returns what it read there.
+    ''' A dialog that never opens leaves nothing to answer once the form is gone.
     ''' </summary>
     Function Answer(button As String) As Func(Of String)
         Dim seen As String = Nothing
+        Dim owner As Form = Application.OpenForms(Application.OpenForms.Count - 1)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
+                If owner.IsDisposed Then timer.Dispose() : Return
                 Dim dialog As Form = Application.OpenForms(Application.OpenForms.Count - 1)
                 If TypeOf dialog Is ODRec Then Return
                 timer.Dispose()
@@ -123,6 +126,8 @@ Friend Module Driver
         Next
         Return all
     End Function
+
+    Friend Const OutOfSequence As String = " -- This record is out of sequence -- ; -- This record is out of sequence --;"
 
     Sub WaitFor(condition As Func(Of Boolean))
         Dim until As Date = Date.Now.AddSeconds(5)

@@ -71,6 +71,31 @@ Public Class RecordingTests
     End Sub
 
     <Fact>
+    Public Sub APressAfterAPeriodLoggedEarlierInTheMediaAsksNothing()
+        Using form As ODRec = Validated(100, "Walk+")
+            Press(form, Keys.F1, 40, Keys.F1, 50, Keys.F1, 20, Keys.F1, 30)
+            Dim seen As Func(Of String) = Answer("No")
+            Press(form, Keys.F1, 60)
+            Assert.Null(seen())
+            Assert.Equal("00:01:00: Walk [Start] / Key: F1", form.LastAction.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AMergeWithdrawsTheOpenStartsLineAndKeepsTheLinesOfOtherKeys()
+        Using form As ODRec = Validated(100, "Walk+", "Peck")
+            form.AxWindowsMediaPlayer1.Ctlcontrols.currentPosition = 5
+            form.SetStart.PerformClick()
+            Press(form, Keys.F1, 20, Keys.F1, 40, Keys.F1, 10, Keys.F2, 15)
+            Answer("Yes")
+            Press(form, Keys.F1, 30)
+            Press(form, Keys.F2, 60)
+            Assert.Equal({"1;1;20;Walk [Start]", "2;2;40;Walk [Stop]", "", "4;1;15;Peck", "5;2;60;Peck", ""}, Saved(form.SaveDB, form.SaveFileDialog1, ".csv").Skip(4).Take(6))
+            Assert.Equal({"1;00:10.000;00:30.000;00:15.000;", "2;" & OutOfSequence & "01:00.000;"}, Saved(form.SaveTable, form.SaveFileDialog1, ".csv").Skip(4))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DeleteShowsTheWorkInProgressNotice()
         Using form As ODRec = Validated(100, "Peck")
             Press(form, Keys.F1, 5)
