@@ -39,18 +39,18 @@ Partial Public Class ODRec
 			' behaviour row is 30 pixels tall.
 			YOffSet = 50
 			wGraph = 30
-			' Only behaviours with a non-empty name count towards the image height. If all nine
-			' are blank, count is 0 and the image is 500 x 100 with only the axis.
-			If Me.TextBoxF1.Text <> "" Then count = count + 1
-			If Me.TextBoxF2.Text <> "" Then count = count + 1
-			If Me.TextBoxF3.Text <> "" Then count = count + 1
-			If Me.TextBoxF4.Text <> "" Then count = count + 1
-			If Me.TextBoxF5.Text <> "" Then count = count + 1
-			If Me.TextBoxF6.Text <> "" Then count = count + 1
-			If Me.TextBoxF7.Text <> "" Then count = count + 1
-			If Me.TextBoxF8.Text <> "" Then count = count + 1
-			If Me.TextBoxF9.Text <> "" Then count = count + 1
-            ' Height is 2 * 50 + 30 * count, so three named behaviours give a 500 x 190 image.
+			' Each row is drawn at its slot's offset, so the image is as tall as the last named
+			' slot. If all nine are blank, count is 0 and the image is 500 x 100 with only the axis.
+			If Me.TextBoxF1.Text <> "" Then count = 1
+			If Me.TextBoxF2.Text <> "" Then count = 2
+			If Me.TextBoxF3.Text <> "" Then count = 3
+			If Me.TextBoxF4.Text <> "" Then count = 4
+			If Me.TextBoxF5.Text <> "" Then count = 5
+			If Me.TextBoxF6.Text <> "" Then count = 6
+			If Me.TextBoxF7.Text <> "" Then count = 7
+			If Me.TextBoxF8.Text <> "" Then count = 8
+			If Me.TextBoxF9.Text <> "" Then count = 9
+            ' Height is 2 * 50 + 30 * count, so names up to F3 give a 500 x 190 image.
             bmp = New Bitmap(500, (2 * YOffSet) + (wGraph * count))
 
             g = Graphics.FromImage(bmp)
@@ -97,10 +97,10 @@ Partial Public Class ODRec
                     ' When checked, column 2 is an end value, with -1 meaning the event has no end
                     ' yet. When unchecked, column 2 is used directly as a bar width in pixels.
                     If CheckBoxF1.Checked Then
-                        ' The -1 tests must come before the "< _SeqStopNb" tests. Because -1 is
+                        ' The -1 tests must come before the "<= _SeqStopNb" tests. Because -1 is
                         ' below _SeqStopNb, those later branches would otherwise take an open
                         ' event and build its width from -1.
-                        If _F1_Array(Counter, 1) > _SeqStartNb And _F1_Array(Counter, 2) = -1 Then
+                        If _F1_Array(Counter, 1) >= _SeqStartNb And _F1_Array(Counter, 2) = -1 Then
                             ' Start offset in pixels, which relies on _SeqStopNb differing from
                             ' _SeqStartNb. For example, with a sequence of 10 to 50 and a start of
                             ' 20, the offset is 400 * 10 / 40 = 100, so the bar begins at x = 150
@@ -117,18 +117,18 @@ Partial Public Class ODRec
                             ' nothing is drawn.
                             PrevF = 0
                             PostF = 0
-                        ElseIf _F1_Array(Counter, 1) > _SeqStartNb And _F1_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F1_Array(Counter, 1) >= _SeqStartNb And _F1_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = CInt(400 * ((_F1_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             ' -Int(-x) rounds up, so any event with a positive fractional width
                             ' still gets at least 1 pixel. For example, with a sequence of 10 to
                             ' 50, a start of 20 and an end of 35, the width is ceiling(400 * 25 /
                             ' 40 - 100) = 150.
                             PostF = CInt(-Int(-(400 * ((_F1_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
-                        ElseIf _F1_Array(Counter, 1) > _SeqStartNb And _F1_Array(Counter, 2) > _SeqStopNb Then
+                        ElseIf _F1_Array(Counter, 1) >= _SeqStartNb And _F1_Array(Counter, 2) > _SeqStopNb Then
                             PrevF = CInt(400 * ((_F1_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             ' An event that ends after the sequence is cut off at 100%.
                             PostF = 400 - PrevF
-                        ElseIf _F1_Array(Counter, 1) < _SeqStartNb And _F1_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F1_Array(Counter, 1) < _SeqStartNb And _F1_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = 0
                             ' An event that started before the sequence is cut off at 0%, so its
                             ' width is just the scaled end position.
@@ -142,10 +142,12 @@ Partial Public Class ODRec
                     Else
                         ' The start is scaled exactly as in the checked branches.
                         PrevF = CInt(400 * ((_F1_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
-                        If _F1_Array(Counter, 1) < _SeqStopNb Or _F1_Array(Counter, 1) > _SeqStartNb Then
+                        If _F1_Array(Counter, 1) <= _SeqStopNb And _F1_Array(Counter, 1) >= _SeqStartNb Then
                             ' Column 2 is taken as a pixel width without any scaling against the
-                            ' sequence length.
+                            ' sequence length. An event outside the sequence gets no width.
                             PostF = CInt(_F1_Array(Counter, 2))
+                        Else
+                            PostF = 0
                         End If
                     End If
                     ' x is the plot's left edge plus the start offset, and y is 15 pixels below
@@ -162,7 +164,7 @@ Partial Public Class ODRec
                 g.DrawString(Me.TextBoxF2.Text & ":", New Font("Arial", CSng(10)), Brushes.Black, CSng(52), CSng(wGraph + YOffSet))
                 For Counter = 1 To _counterF2Action
                     If CheckBoxF2.Checked Then
-                        If _F2_Array(Counter, 1) > _SeqStartNb And _F2_Array(Counter, 2) = -1 Then
+                        If _F2_Array(Counter, 1) >= _SeqStartNb And _F2_Array(Counter, 2) = -1 Then
                             PrevF = CInt(400 * ((_F2_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
                         ElseIf _F2_Array(Counter, 1) < _SeqStartNb And _F2_Array(Counter, 2) = -1 Then
@@ -171,13 +173,13 @@ Partial Public Class ODRec
                         ElseIf _F2_Array(Counter, 1) > _SeqStopNb And _F2_Array(Counter, 2) = -1 Then
                             PrevF = 0
                             PostF = 0
-                        ElseIf _F2_Array(Counter, 1) > _SeqStartNb And _F2_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F2_Array(Counter, 1) >= _SeqStartNb And _F2_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = CInt(400 * ((_F2_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = CInt(-Int(-(400 * ((_F2_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
-                        ElseIf _F2_Array(Counter, 1) > _SeqStartNb And _F2_Array(Counter, 2) > _SeqStopNb Then
+                        ElseIf _F2_Array(Counter, 1) >= _SeqStartNb And _F2_Array(Counter, 2) > _SeqStopNb Then
                             PrevF = CInt(400 * ((_F2_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
-                        ElseIf _F2_Array(Counter, 1) < _SeqStartNb And _F2_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F2_Array(Counter, 1) < _SeqStartNb And _F2_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = 0
                             PostF = CInt(-Int(-(400 * ((_F2_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
                         Else
@@ -186,8 +188,10 @@ Partial Public Class ODRec
                         End If
                     Else
                         PrevF = CInt(400 * ((_F2_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
-                        If _F2_Array(Counter, 1) < _SeqStopNb Or _F2_Array(Counter, 1) > _SeqStartNb Then
+                        If _F2_Array(Counter, 1) <= _SeqStopNb And _F2_Array(Counter, 1) >= _SeqStartNb Then
                             PostF = CInt(_F2_Array(Counter, 2))
+                        Else
+                            PostF = 0
                         End If
                     End If
                     g.FillRectangle(BrushF2, 50 + PrevF, wGraph + YOffSet + 15, PostF, 10)
@@ -201,7 +205,7 @@ Partial Public Class ODRec
 
                 For Counter = 1 To _counterF3Action
                     If CheckBoxF3.Checked Then
-                        If _F3_Array(Counter, 1) > _SeqStartNb And _F3_Array(Counter, 2) = -1 Then
+                        If _F3_Array(Counter, 1) >= _SeqStartNb And _F3_Array(Counter, 2) = -1 Then
                             PrevF = CInt(400 * ((_F3_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
                         ElseIf _F3_Array(Counter, 1) < _SeqStartNb And _F3_Array(Counter, 2) = -1 Then
@@ -210,13 +214,13 @@ Partial Public Class ODRec
                         ElseIf _F3_Array(Counter, 1) > _SeqStopNb And _F3_Array(Counter, 2) = -1 Then
                             PrevF = 0
                             PostF = 0
-                        ElseIf _F3_Array(Counter, 1) > _SeqStartNb And _F3_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F3_Array(Counter, 1) >= _SeqStartNb And _F3_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = CInt(400 * ((_F3_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = CInt(-Int(-(400 * ((_F3_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
-                        ElseIf _F3_Array(Counter, 1) > _SeqStartNb And _F3_Array(Counter, 2) > _SeqStopNb Then
+                        ElseIf _F3_Array(Counter, 1) >= _SeqStartNb And _F3_Array(Counter, 2) > _SeqStopNb Then
                             PrevF = CInt(400 * ((_F3_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
-                        ElseIf _F3_Array(Counter, 1) < _SeqStartNb And _F3_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F3_Array(Counter, 1) < _SeqStartNb And _F3_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = 0
                             PostF = CInt(-Int(-(400 * ((_F3_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
                         Else
@@ -225,8 +229,10 @@ Partial Public Class ODRec
                         End If
                     Else
                         PrevF = CInt(400 * ((_F3_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
-                        If _F3_Array(Counter, 1) < _SeqStopNb Or _F3_Array(Counter, 1) > _SeqStartNb Then
+                        If _F3_Array(Counter, 1) <= _SeqStopNb And _F3_Array(Counter, 1) >= _SeqStartNb Then
                             PostF = CInt(_F3_Array(Counter, 2))
+                        Else
+                            PostF = 0
                         End If
                     End If
                     g.FillRectangle(BrushF3, 50 + PrevF, 2 * wGraph + YOffSet + 15, PostF, 10)
@@ -239,7 +245,7 @@ Partial Public Class ODRec
 
                 For Counter = 1 To _counterF4Action
                     If CheckBoxF4.Checked Then
-                        If _F4_Array(Counter, 1) > _SeqStartNb And _F4_Array(Counter, 2) = -1 Then
+                        If _F4_Array(Counter, 1) >= _SeqStartNb And _F4_Array(Counter, 2) = -1 Then
                             PrevF = CInt(400 * ((_F4_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
                         ElseIf _F4_Array(Counter, 1) < _SeqStartNb And _F4_Array(Counter, 2) = -1 Then
@@ -248,13 +254,13 @@ Partial Public Class ODRec
                         ElseIf _F4_Array(Counter, 1) > _SeqStopNb And _F4_Array(Counter, 2) = -1 Then
                             PrevF = 0
                             PostF = 0
-                        ElseIf _F4_Array(Counter, 1) > _SeqStartNb And _F4_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F4_Array(Counter, 1) >= _SeqStartNb And _F4_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = CInt(400 * ((_F4_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = CInt(-Int(-(400 * ((_F4_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
-                        ElseIf _F4_Array(Counter, 1) > _SeqStartNb And _F4_Array(Counter, 2) > _SeqStopNb Then
+                        ElseIf _F4_Array(Counter, 1) >= _SeqStartNb And _F4_Array(Counter, 2) > _SeqStopNb Then
                             PrevF = CInt(400 * ((_F4_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
-                        ElseIf _F4_Array(Counter, 1) < _SeqStartNb And _F4_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F4_Array(Counter, 1) < _SeqStartNb And _F4_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = 0
                             PostF = CInt(-Int(-(400 * ((_F4_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
                         Else
@@ -263,8 +269,10 @@ Partial Public Class ODRec
                         End If
                     Else
                         PrevF = CInt(400 * ((_F4_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
-                        If _F4_Array(Counter, 1) < _SeqStopNb Or _F4_Array(Counter, 1) > _SeqStartNb Then
+                        If _F4_Array(Counter, 1) <= _SeqStopNb And _F4_Array(Counter, 1) >= _SeqStartNb Then
                             PostF = CInt(_F4_Array(Counter, 2))
+                        Else
+                            PostF = 0
                         End If
                     End If
                     g.FillRectangle(BrushF4, 50 + PrevF, 3 * wGraph + YOffSet + 15, PostF, 10)
@@ -280,7 +288,7 @@ Partial Public Class ODRec
 
                 For Counter = 1 To _counterF5Action
                     If CheckBoxF5.Checked Then
-                        If _F5_Array(Counter, 1) > _SeqStartNb And _F5_Array(Counter, 2) = -1 Then
+                        If _F5_Array(Counter, 1) >= _SeqStartNb And _F5_Array(Counter, 2) = -1 Then
                             PrevF = CInt(400 * ((_F5_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
                         ElseIf _F5_Array(Counter, 1) < _SeqStartNb And _F5_Array(Counter, 2) = -1 Then
@@ -289,13 +297,13 @@ Partial Public Class ODRec
                         ElseIf _F5_Array(Counter, 1) > _SeqStopNb And _F5_Array(Counter, 2) = -1 Then
                             PrevF = 0
                             PostF = 0
-                        ElseIf _F5_Array(Counter, 1) > _SeqStartNb And _F5_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F5_Array(Counter, 1) >= _SeqStartNb And _F5_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = CInt(400 * ((_F5_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = CInt(-Int(-(400 * ((_F5_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
-                        ElseIf _F5_Array(Counter, 1) > _SeqStartNb And _F5_Array(Counter, 2) > _SeqStopNb Then
+                        ElseIf _F5_Array(Counter, 1) >= _SeqStartNb And _F5_Array(Counter, 2) > _SeqStopNb Then
                             PrevF = CInt(400 * ((_F5_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
-                        ElseIf _F5_Array(Counter, 1) < _SeqStartNb And _F5_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F5_Array(Counter, 1) < _SeqStartNb And _F5_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = 0
                             PostF = CInt(-Int(-(400 * ((_F5_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
                         Else
@@ -304,8 +312,10 @@ Partial Public Class ODRec
                         End If
                     Else
                         PrevF = CInt(400 * ((_F5_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
-                        If _F5_Array(Counter, 1) < _SeqStopNb Or _F5_Array(Counter, 1) > _SeqStartNb Then
+                        If _F5_Array(Counter, 1) <= _SeqStopNb And _F5_Array(Counter, 1) >= _SeqStartNb Then
                             PostF = CInt(_F5_Array(Counter, 2))
+                        Else
+                            PostF = 0
                         End If
                     End If
                     g.FillRectangle(BrushF5, 50 + PrevF, 4 * wGraph + YOffSet + 15, PostF, 10)
@@ -318,7 +328,7 @@ Partial Public Class ODRec
 
                 For Counter = 1 To _counterF6Action
                     If CheckBoxF6.Checked Then
-                        If _F6_Array(Counter, 1) > _SeqStartNb And _F6_Array(Counter, 2) = -1 Then
+                        If _F6_Array(Counter, 1) >= _SeqStartNb And _F6_Array(Counter, 2) = -1 Then
                             PrevF = CInt(400 * ((_F6_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
                         ElseIf _F6_Array(Counter, 1) < _SeqStartNb And _F6_Array(Counter, 2) = -1 Then
@@ -327,13 +337,13 @@ Partial Public Class ODRec
                         ElseIf _F6_Array(Counter, 1) > _SeqStopNb And _F6_Array(Counter, 2) = -1 Then
                             PrevF = 0
                             PostF = 0
-                        ElseIf _F6_Array(Counter, 1) > _SeqStartNb And _F6_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F6_Array(Counter, 1) >= _SeqStartNb And _F6_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = CInt(400 * ((_F6_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = CInt(-Int(-(400 * ((_F6_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
-                        ElseIf _F6_Array(Counter, 1) > _SeqStartNb And _F6_Array(Counter, 2) > _SeqStopNb Then
+                        ElseIf _F6_Array(Counter, 1) >= _SeqStartNb And _F6_Array(Counter, 2) > _SeqStopNb Then
                             PrevF = CInt(400 * ((_F6_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
-                        ElseIf _F6_Array(Counter, 1) < _SeqStartNb And _F6_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F6_Array(Counter, 1) < _SeqStartNb And _F6_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = 0
                             PostF = CInt(-Int(-(400 * ((_F6_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
                         Else
@@ -342,8 +352,10 @@ Partial Public Class ODRec
                         End If
                     Else
                         PrevF = CInt(400 * ((_F6_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
-                        If _F6_Array(Counter, 1) < _SeqStopNb Or _F6_Array(Counter, 1) > _SeqStartNb Then
+                        If _F6_Array(Counter, 1) <= _SeqStopNb And _F6_Array(Counter, 1) >= _SeqStartNb Then
                             PostF = CInt(_F6_Array(Counter, 2))
+                        Else
+                            PostF = 0
                         End If
                     End If
                     g.FillRectangle(BrushF6, 50 + PrevF, 5 * wGraph + YOffSet + 15, PostF, 10)
@@ -355,7 +367,7 @@ Partial Public Class ODRec
                 g.DrawString(Me.TextBoxF7.Text & ":", New Font("Arial", CSng(10)), Brushes.Black, CSng(52), CSng(6 * wGraph + YOffSet))
                 For Counter = 1 To _counterF7Action
                     If CheckBoxF7.Checked Then
-                        If _F7_Array(Counter, 1) > _SeqStartNb And _F7_Array(Counter, 2) = -1 Then
+                        If _F7_Array(Counter, 1) >= _SeqStartNb And _F7_Array(Counter, 2) = -1 Then
                             PrevF = CInt(400 * ((_F7_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
                         ElseIf _F7_Array(Counter, 1) < _SeqStartNb And _F7_Array(Counter, 2) = -1 Then
@@ -364,13 +376,13 @@ Partial Public Class ODRec
                         ElseIf _F7_Array(Counter, 1) > _SeqStopNb And _F7_Array(Counter, 2) = -1 Then
                             PrevF = 0
                             PostF = 0
-                        ElseIf _F7_Array(Counter, 1) > _SeqStartNb And _F7_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F7_Array(Counter, 1) >= _SeqStartNb And _F7_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = CInt(400 * ((_F7_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = CInt(-Int(-(400 * ((_F7_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
-                        ElseIf _F7_Array(Counter, 1) > _SeqStartNb And _F7_Array(Counter, 2) > _SeqStopNb Then
+                        ElseIf _F7_Array(Counter, 1) >= _SeqStartNb And _F7_Array(Counter, 2) > _SeqStopNb Then
                             PrevF = CInt(400 * ((_F7_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
-                        ElseIf _F7_Array(Counter, 1) < _SeqStartNb And _F7_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F7_Array(Counter, 1) < _SeqStartNb And _F7_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = 0
                             PostF = CInt(-Int(-(400 * ((_F7_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
                         Else
@@ -379,8 +391,10 @@ Partial Public Class ODRec
                         End If
                     Else
                         PrevF = CInt(400 * ((_F7_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
-                        If _F7_Array(Counter, 1) < _SeqStopNb Or _F7_Array(Counter, 1) > _SeqStartNb Then
+                        If _F7_Array(Counter, 1) <= _SeqStopNb And _F7_Array(Counter, 1) >= _SeqStartNb Then
                             PostF = CInt(_F7_Array(Counter, 2))
+                        Else
+                            PostF = 0
                         End If
                     End If
                     g.FillRectangle(BrushF7, 50 + PrevF, 6 * wGraph + YOffSet + 15, PostF, 10)
@@ -393,7 +407,7 @@ Partial Public Class ODRec
 
                 For Counter = 1 To _counterF8Action
                     If CheckBoxF8.Checked Then
-                        If _F8_Array(Counter, 1) > _SeqStartNb And _F8_Array(Counter, 2) = -1 Then
+                        If _F8_Array(Counter, 1) >= _SeqStartNb And _F8_Array(Counter, 2) = -1 Then
                             PrevF = CInt(400 * ((_F8_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
                         ElseIf _F8_Array(Counter, 1) < _SeqStartNb And _F8_Array(Counter, 2) = -1 Then
@@ -402,13 +416,13 @@ Partial Public Class ODRec
                         ElseIf _F8_Array(Counter, 1) > _SeqStopNb And _F8_Array(Counter, 2) = -1 Then
                             PrevF = 0
                             PostF = 0
-                        ElseIf _F8_Array(Counter, 1) > _SeqStartNb And _F8_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F8_Array(Counter, 1) >= _SeqStartNb And _F8_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = CInt(400 * ((_F8_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = CInt(-Int(-(400 * ((_F8_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
-                        ElseIf _F8_Array(Counter, 1) > _SeqStartNb And _F8_Array(Counter, 2) > _SeqStopNb Then
+                        ElseIf _F8_Array(Counter, 1) >= _SeqStartNb And _F8_Array(Counter, 2) > _SeqStopNb Then
                             PrevF = CInt(400 * ((_F8_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
-                        ElseIf _F8_Array(Counter, 1) < _SeqStartNb And _F8_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F8_Array(Counter, 1) < _SeqStartNb And _F8_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = 0
                             PostF = CInt(-Int(-(400 * ((_F8_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
                         Else
@@ -417,8 +431,10 @@ Partial Public Class ODRec
                         End If
                     Else
                         PrevF = CInt(400 * ((_F8_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
-                        If _F8_Array(Counter, 1) < _SeqStopNb Or _F8_Array(Counter, 1) > _SeqStartNb Then
+                        If _F8_Array(Counter, 1) <= _SeqStopNb And _F8_Array(Counter, 1) >= _SeqStartNb Then
                             PostF = CInt(_F8_Array(Counter, 2))
+                        Else
+                            PostF = 0
                         End If
                     End If
                     g.FillRectangle(BrushF8, 50 + PrevF, 7 * wGraph + YOffSet + 15, PostF, 10)
@@ -432,7 +448,7 @@ Partial Public Class ODRec
                 g.DrawString(Me.TextBoxF9.Text & ":", New Font("Arial", CSng(10)), Brushes.Black, CSng(52), CSng(8 * wGraph + YOffSet))
                 For Counter = 1 To _counterF9Action
                     If CheckBoxF9.Checked Then
-                        If _F9_Array(Counter, 1) > _SeqStartNb And _F9_Array(Counter, 2) = -1 Then
+                        If _F9_Array(Counter, 1) >= _SeqStartNb And _F9_Array(Counter, 2) = -1 Then
                             PrevF = CInt(400 * ((_F9_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
                         ElseIf _F9_Array(Counter, 1) < _SeqStartNb And _F9_Array(Counter, 2) = -1 Then
@@ -441,13 +457,13 @@ Partial Public Class ODRec
                         ElseIf _F9_Array(Counter, 1) > _SeqStopNb And _F9_Array(Counter, 2) = -1 Then
                             PrevF = 0
                             PostF = 0
-                        ElseIf _F9_Array(Counter, 1) > _SeqStartNb And _F9_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F9_Array(Counter, 1) >= _SeqStartNb And _F9_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = CInt(400 * ((_F9_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = CInt(-Int(-(400 * ((_F9_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
-                        ElseIf _F9_Array(Counter, 1) > _SeqStartNb And _F9_Array(Counter, 2) > _SeqStopNb Then
+                        ElseIf _F9_Array(Counter, 1) >= _SeqStartNb And _F9_Array(Counter, 2) > _SeqStopNb Then
                             PrevF = CInt(400 * ((_F9_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
                             PostF = 400 - PrevF
-                        ElseIf _F9_Array(Counter, 1) < _SeqStartNb And _F9_Array(Counter, 2) < _SeqStopNb Then
+                        ElseIf _F9_Array(Counter, 1) < _SeqStartNb And _F9_Array(Counter, 2) <= _SeqStopNb Then
                             PrevF = 0
                             PostF = CInt(-Int(-(400 * ((_F9_Array(Counter, 2) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)) - PrevF)))
                         Else
@@ -456,8 +472,10 @@ Partial Public Class ODRec
                         End If
                     Else
                         PrevF = CInt(400 * ((_F9_Array(Counter, 1) - _SeqStartNb) / (_SeqStopNb - _SeqStartNb)))
-                        If _F9_Array(Counter, 1) < _SeqStopNb Or _F9_Array(Counter, 1) > _SeqStartNb Then
+                        If _F9_Array(Counter, 1) <= _SeqStopNb And _F9_Array(Counter, 1) >= _SeqStartNb Then
                             PostF = CInt(_F9_Array(Counter, 2))
+                        Else
+                            PostF = 0
                         End If
                     End If
                     g.FillRectangle(BrushF9, 50 + PrevF, 8 * wGraph + YOffSet + 15, PostF, 10)
@@ -466,6 +484,8 @@ Partial Public Class ODRec
             ' Bitmap.Save without a format writes a new in-memory bitmap as PNG, whatever
             ' extension the chosen file name has.
             bmp.Save(Me.SaveFileDialog2.FileName)
+            g.Dispose()
+            bmp.Dispose()
         End If
     End Sub
 

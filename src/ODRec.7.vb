@@ -141,7 +141,7 @@ Partial Public Class ODRec
                     ' (20, -1) gives 20;100, (5, -1) gives 10;100, (20, 60) gives 20;60, (20, 150)
                     ' gives 20;100, (5, 60) gives 10;60, (5, 150) gives 10;100, and (2, 8) gives
                     ' the out-of-sequence cells.
-                    If _F1_Array(k, 1) > _SeqStartNb And _F1_Array(k, 1) < _SeqStopNb And _F1_Array(k, 2) = -1 Then
+                    If _F1_Array(k, 1) >= _SeqStartNb And _F1_Array(k, 1) < _SeqStopNb And _F1_Array(k, 2) = -1 Then
                         ' This is an open record that started inside the session, so it is written
                         ' as running until the session stop.
                         If TimeFrmtHH.Checked Then
@@ -162,15 +162,16 @@ Partial Public Class ODRec
                         ' therefore fills the same two cells as a start and stop pair and keeps
                         ' the following columns in place.
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
-                    ElseIf _F1_Array(k, 1) > _SeqStartNb And _F1_Array(k, 2) < _SeqStopNb Then
+                    ElseIf k <= _counterF1Action And _F1_Array(k, 1) >= _SeqStartNb And _F1_Array(k, 2) <= _SeqStopNb Then
                         ' This is a closed record that lies inside the session and is written
-                        ' unchanged.
+                        ' unchanged. A row past this category's last record holds 0 and 0 and is
+                        ' not one.
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F1_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_F1_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F1_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_F1_Array(k, 2), "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F1_Array(k, 1) > _SeqStartNb And _F1_Array(k, 1) < _SeqStopNb And _F1_Array(k, 2) > _SeqStopNb Then
+                    ElseIf _F1_Array(k, 1) >= _SeqStartNb And _F1_Array(k, 1) < _SeqStopNb And _F1_Array(k, 2) > _SeqStopNb Then
                         ' This record started inside the session but stopped after it, so its stop
                         ' is cut to the session stop.
                         If TimeFrmtHH.Checked Then
@@ -178,7 +179,7 @@ Partial Public Class ODRec
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F1_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_SeqStopNb, "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F1_Array(k, 1) < _SeqStartNb And _F1_Array(k, 2) < _SeqStopNb And _F1_Array(k, 2) > _SeqStartNb Then
+                    ElseIf _F1_Array(k, 1) < _SeqStartNb And _F1_Array(k, 2) <= _SeqStopNb And _F1_Array(k, 2) > _SeqStartNb Then
                         ' This record started before the session and stopped inside it, so its
                         ' start is moved up to the session start.
                         If TimeFrmtHH.Checked Then
@@ -201,21 +202,23 @@ Partial Public Class ODRec
                         ' This record started after the session stopped.
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
                     Else
-                        ' All the tests above are strict. A start equal to _SeqStartNb, or a stop
-                        ' equal to _SeqStopNb, matches none of the clipping branches and lands
-                        ' here as out of sequence.
+                        ' A row past this category's last record, whose times are still 0, lands
+                        ' here as out of sequence when the session starts at 0.
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
                     End If
                 ElseIf TextBoxF1.Text <> "" Then
                     ' A single-column category writes only the start time. The time is written
-                    ' only when it lies strictly between the session start and stop. Otherwise
-                    ' nothing is appended for this category in this row, not even a ';'.
-                    If _F1_Array(k, 1) < _SeqStopNb And _F1_Array(k, 1) > _SeqStartNb Then
+                    ' only when this row holds a record of the category and it lies within the
+                    ' session start and stop. Otherwise the cell is left empty, so the later
+                    ' columns stay under their titles.
+                    If k <= _counterF1Action And _F1_Array(k, 1) <= _SeqStopNb And _F1_Array(k, 1) >= _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F1_Array(k, 1), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F1_Array(k, 1), "mm:ss.hhh") & ";"
                         End If
+                    Else
+                        TmpStringLine = TmpStringLine & ";"
                     End If
                 End If
 
@@ -223,7 +226,7 @@ Partial Public Class ODRec
                 If TextBoxF2.Text <> "" And CheckBoxF2.Checked = True Then
                     ' Categories 2 to 8 use the same branch order, clipping and marker text as
                     ' category 1. Only the array and the controls differ.
-                    If _F2_Array(k, 1) > _SeqStartNb And _F2_Array(k, 1) < _SeqStopNb And _F2_Array(k, 2) = -1 Then
+                    If _F2_Array(k, 1) >= _SeqStartNb And _F2_Array(k, 1) < _SeqStopNb And _F2_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F2_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -237,19 +240,19 @@ Partial Public Class ODRec
                         End If
                     ElseIf _F2_Array(k, 1) > _SeqStopNb And _F2_Array(k, 2) = -1 Then
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
-                    ElseIf _F2_Array(k, 1) > _SeqStartNb And _F2_Array(k, 2) < _SeqStopNb Then
+                    ElseIf k <= _counterF2Action And _F2_Array(k, 1) >= _SeqStartNb And _F2_Array(k, 2) <= _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F2_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_F2_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F2_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_F2_Array(k, 2), "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F2_Array(k, 1) > _SeqStartNb And _F2_Array(k, 1) < _SeqStopNb And _F2_Array(k, 2) > _SeqStopNb Then
+                    ElseIf _F2_Array(k, 1) >= _SeqStartNb And _F2_Array(k, 1) < _SeqStopNb And _F2_Array(k, 2) > _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F2_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F2_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_SeqStopNb, "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F2_Array(k, 1) < _SeqStartNb And _F2_Array(k, 2) < _SeqStopNb And _F2_Array(k, 2) > _SeqStartNb Then
+                    ElseIf _F2_Array(k, 1) < _SeqStartNb And _F2_Array(k, 2) <= _SeqStopNb And _F2_Array(k, 2) > _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_SeqStartNb, "HH:mm:ss") & ";" & TimeFct(_F2_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -269,19 +272,21 @@ Partial Public Class ODRec
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
                     End If
                 ElseIf TextBoxF2.Text <> "" Then
-                    If _F2_Array(k, 1) < _SeqStopNb And _F2_Array(k, 1) > _SeqStartNb Then
+                    If k <= _counterF2Action And _F2_Array(k, 1) <= _SeqStopNb And _F2_Array(k, 1) >= _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F2_Array(k, 1), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F2_Array(k, 1), "mm:ss.hhh") & ";"
                         End If
+                    Else
+                        TmpStringLine = TmpStringLine & ";"
                     End If
                 End If
 
                 'funct3' printed
                 If TextBoxF3.Text <> "" And CheckBoxF3.Checked = True Then
                     ' Same rules as category 1, applied to _F3_Array.
-                    If _F3_Array(k, 1) > _SeqStartNb And _F3_Array(k, 1) < _SeqStopNb And _F3_Array(k, 2) = -1 Then
+                    If _F3_Array(k, 1) >= _SeqStartNb And _F3_Array(k, 1) < _SeqStopNb And _F3_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F3_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -295,19 +300,19 @@ Partial Public Class ODRec
                         End If
                     ElseIf _F3_Array(k, 1) > _SeqStopNb And _F3_Array(k, 2) = -1 Then
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
-                    ElseIf _F3_Array(k, 1) > _SeqStartNb And _F3_Array(k, 2) < _SeqStopNb Then
+                    ElseIf k <= _counterF3Action And _F3_Array(k, 1) >= _SeqStartNb And _F3_Array(k, 2) <= _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F3_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_F3_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F3_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_F3_Array(k, 2), "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F3_Array(k, 1) > _SeqStartNb And _F3_Array(k, 1) < _SeqStopNb And _F3_Array(k, 2) > _SeqStopNb Then
+                    ElseIf _F3_Array(k, 1) >= _SeqStartNb And _F3_Array(k, 1) < _SeqStopNb And _F3_Array(k, 2) > _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F3_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F3_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_SeqStopNb, "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F3_Array(k, 1) < _SeqStartNb And _F3_Array(k, 2) < _SeqStopNb And _F3_Array(k, 2) > _SeqStartNb Then
+                    ElseIf _F3_Array(k, 1) < _SeqStartNb And _F3_Array(k, 2) <= _SeqStopNb And _F3_Array(k, 2) > _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_SeqStartNb, "HH:mm:ss") & ";" & TimeFct(_F3_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -327,19 +332,21 @@ Partial Public Class ODRec
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
                     End If
                 ElseIf TextBoxF3.Text <> "" Then
-                    If _F3_Array(k, 1) < _SeqStopNb And _F3_Array(k, 1) > _SeqStartNb Then
+                    If k <= _counterF3Action And _F3_Array(k, 1) <= _SeqStopNb And _F3_Array(k, 1) >= _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F3_Array(k, 1), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F3_Array(k, 1), "mm:ss.hhh") & ";"
                         End If
+                    Else
+                        TmpStringLine = TmpStringLine & ";"
                     End If
                 End If
 
                 'funct4' printed
                 If TextBoxF4.Text <> "" And CheckBoxF4.Checked = True Then
                     ' Same rules as category 1, applied to _F4_Array.
-                    If _F4_Array(k, 1) > _SeqStartNb And _F4_Array(k, 1) < _SeqStopNb And _F4_Array(k, 2) = -1 Then
+                    If _F4_Array(k, 1) >= _SeqStartNb And _F4_Array(k, 1) < _SeqStopNb And _F4_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F4_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -353,19 +360,19 @@ Partial Public Class ODRec
                         End If
                     ElseIf _F4_Array(k, 1) > _SeqStopNb And _F4_Array(k, 2) = -1 Then
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
-                    ElseIf _F4_Array(k, 1) > _SeqStartNb And _F4_Array(k, 2) < _SeqStopNb Then
+                    ElseIf k <= _counterF4Action And _F4_Array(k, 1) >= _SeqStartNb And _F4_Array(k, 2) <= _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F4_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_F4_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F4_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_F4_Array(k, 2), "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F4_Array(k, 1) > _SeqStartNb And _F4_Array(k, 1) < _SeqStopNb And _F4_Array(k, 2) > _SeqStopNb Then
+                    ElseIf _F4_Array(k, 1) >= _SeqStartNb And _F4_Array(k, 1) < _SeqStopNb And _F4_Array(k, 2) > _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F4_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F4_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_SeqStopNb, "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F4_Array(k, 1) < _SeqStartNb And _F4_Array(k, 2) < _SeqStopNb And _F4_Array(k, 2) > _SeqStartNb Then
+                    ElseIf _F4_Array(k, 1) < _SeqStartNb And _F4_Array(k, 2) <= _SeqStopNb And _F4_Array(k, 2) > _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_SeqStartNb, "HH:mm:ss") & ";" & TimeFct(_F4_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -385,19 +392,21 @@ Partial Public Class ODRec
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
                     End If
                 ElseIf TextBoxF4.Text <> "" Then
-                    If _F4_Array(k, 1) < _SeqStopNb And _F4_Array(k, 1) > _SeqStartNb Then
+                    If k <= _counterF4Action And _F4_Array(k, 1) <= _SeqStopNb And _F4_Array(k, 1) >= _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F4_Array(k, 1), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F4_Array(k, 1), "mm:ss.hhh") & ";"
                         End If
+                    Else
+                        TmpStringLine = TmpStringLine & ";"
                     End If
                 End If
 
                 'funct5' printed
                 If TextBoxF5.Text <> "" And CheckBoxF5.Checked = True Then
                     ' Same rules as category 1, applied to _F5_Array.
-                    If _F5_Array(k, 1) > _SeqStartNb And _F5_Array(k, 1) < _SeqStopNb And _F5_Array(k, 2) = -1 Then
+                    If _F5_Array(k, 1) >= _SeqStartNb And _F5_Array(k, 1) < _SeqStopNb And _F5_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F5_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -411,19 +420,19 @@ Partial Public Class ODRec
                         End If
                     ElseIf _F5_Array(k, 1) > _SeqStopNb And _F5_Array(k, 2) = -1 Then
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
-                    ElseIf _F5_Array(k, 1) > _SeqStartNb And _F5_Array(k, 2) < _SeqStopNb Then
+                    ElseIf k <= _counterF5Action And _F5_Array(k, 1) >= _SeqStartNb And _F5_Array(k, 2) <= _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F5_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_F5_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F5_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_F5_Array(k, 2), "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F5_Array(k, 1) > _SeqStartNb And _F5_Array(k, 1) < _SeqStopNb And _F5_Array(k, 2) > _SeqStopNb Then
+                    ElseIf _F5_Array(k, 1) >= _SeqStartNb And _F5_Array(k, 1) < _SeqStopNb And _F5_Array(k, 2) > _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F5_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F5_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_SeqStopNb, "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F5_Array(k, 1) < _SeqStartNb And _F5_Array(k, 2) < _SeqStopNb And _F5_Array(k, 2) > _SeqStartNb Then
+                    ElseIf _F5_Array(k, 1) < _SeqStartNb And _F5_Array(k, 2) <= _SeqStopNb And _F5_Array(k, 2) > _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_SeqStartNb, "HH:mm:ss") & ";" & TimeFct(_F5_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -443,19 +452,21 @@ Partial Public Class ODRec
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
                     End If
                 ElseIf TextBoxF5.Text <> "" Then
-                    If _F5_Array(k, 1) < _SeqStopNb And _F5_Array(k, 1) > _SeqStartNb Then
+                    If k <= _counterF5Action And _F5_Array(k, 1) <= _SeqStopNb And _F5_Array(k, 1) >= _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F5_Array(k, 1), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F5_Array(k, 1), "mm:ss.hhh") & ";"
                         End If
+                    Else
+                        TmpStringLine = TmpStringLine & ";"
                     End If
                 End If
 
                 'funct6' printed
                 If TextBoxF6.Text <> "" And CheckBoxF6.Checked = True Then
                     ' Same rules as category 1, applied to _F6_Array.
-                    If _F6_Array(k, 1) > _SeqStartNb And _F6_Array(k, 1) < _SeqStopNb And _F6_Array(k, 2) = -1 Then
+                    If _F6_Array(k, 1) >= _SeqStartNb And _F6_Array(k, 1) < _SeqStopNb And _F6_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F6_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -469,19 +480,19 @@ Partial Public Class ODRec
                         End If
                     ElseIf _F6_Array(k, 1) > _SeqStopNb And _F6_Array(k, 2) = -1 Then
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
-                    ElseIf _F6_Array(k, 1) > _SeqStartNb And _F6_Array(k, 2) < _SeqStopNb Then
+                    ElseIf k <= _counterF6Action And _F6_Array(k, 1) >= _SeqStartNb And _F6_Array(k, 2) <= _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F6_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_F6_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F6_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_F6_Array(k, 2), "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F6_Array(k, 1) > _SeqStartNb And _F6_Array(k, 1) < _SeqStopNb And _F6_Array(k, 2) > _SeqStopNb Then
+                    ElseIf _F6_Array(k, 1) >= _SeqStartNb And _F6_Array(k, 1) < _SeqStopNb And _F6_Array(k, 2) > _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F6_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F6_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_SeqStopNb, "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F6_Array(k, 1) < _SeqStartNb And _F6_Array(k, 2) < _SeqStopNb And _F6_Array(k, 2) > _SeqStartNb Then
+                    ElseIf _F6_Array(k, 1) < _SeqStartNb And _F6_Array(k, 2) <= _SeqStopNb And _F6_Array(k, 2) > _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_SeqStartNb, "HH:mm:ss") & ";" & TimeFct(_F6_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -501,19 +512,21 @@ Partial Public Class ODRec
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
                     End If
                 ElseIf TextBoxF6.Text <> "" Then
-                    If _F6_Array(k, 1) < _SeqStopNb And _F6_Array(k, 1) > _SeqStartNb Then
+                    If k <= _counterF6Action And _F6_Array(k, 1) <= _SeqStopNb And _F6_Array(k, 1) >= _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F6_Array(k, 1), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F6_Array(k, 1), "mm:ss.hhh") & ";"
                         End If
+                    Else
+                        TmpStringLine = TmpStringLine & ";"
                     End If
                 End If
 
                 'funct7' printed
                 If TextBoxF7.Text <> "" And CheckBoxF7.Checked = True Then
                     ' Same rules as category 1, applied to _F7_Array.
-                    If _F7_Array(k, 1) > _SeqStartNb And _F7_Array(k, 1) < _SeqStopNb And _F7_Array(k, 2) = -1 Then
+                    If _F7_Array(k, 1) >= _SeqStartNb And _F7_Array(k, 1) < _SeqStopNb And _F7_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F7_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -527,19 +540,19 @@ Partial Public Class ODRec
                         End If
                     ElseIf _F7_Array(k, 1) > _SeqStopNb And _F7_Array(k, 2) = -1 Then
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
-                    ElseIf _F7_Array(k, 1) > _SeqStartNb And _F7_Array(k, 2) < _SeqStopNb Then
+                    ElseIf k <= _counterF7Action And _F7_Array(k, 1) >= _SeqStartNb And _F7_Array(k, 2) <= _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F7_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_F7_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F7_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_F7_Array(k, 2), "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F7_Array(k, 1) > _SeqStartNb And _F7_Array(k, 1) < _SeqStopNb And _F7_Array(k, 2) > _SeqStopNb Then
+                    ElseIf _F7_Array(k, 1) >= _SeqStartNb And _F7_Array(k, 1) < _SeqStopNb And _F7_Array(k, 2) > _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F7_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F7_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_SeqStopNb, "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F7_Array(k, 1) < _SeqStartNb And _F7_Array(k, 2) < _SeqStopNb And _F7_Array(k, 2) > _SeqStartNb Then
+                    ElseIf _F7_Array(k, 1) < _SeqStartNb And _F7_Array(k, 2) <= _SeqStopNb And _F7_Array(k, 2) > _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_SeqStartNb, "HH:mm:ss") & ";" & TimeFct(_F7_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -559,19 +572,21 @@ Partial Public Class ODRec
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
                     End If
                 ElseIf TextBoxF7.Text <> "" Then
-                    If _F7_Array(k, 1) < _SeqStopNb And _F7_Array(k, 1) > _SeqStartNb Then
+                    If k <= _counterF7Action And _F7_Array(k, 1) <= _SeqStopNb And _F7_Array(k, 1) >= _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F7_Array(k, 1), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F7_Array(k, 1), "mm:ss.hhh") & ";"
                         End If
+                    Else
+                        TmpStringLine = TmpStringLine & ";"
                     End If
                 End If
 
                 'funct8' printed
                 If TextBoxF8.Text <> "" And CheckBoxF8.Checked = True Then
                     ' Same rules as category 1, applied to _F8_Array.
-                    If _F8_Array(k, 1) > _SeqStartNb And _F8_Array(k, 1) < _SeqStopNb And _F8_Array(k, 2) = -1 Then
+                    If _F8_Array(k, 1) >= _SeqStartNb And _F8_Array(k, 1) < _SeqStopNb And _F8_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F8_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -585,19 +600,19 @@ Partial Public Class ODRec
                         End If
                     ElseIf _F8_Array(k, 1) > _SeqStopNb And _F8_Array(k, 2) = -1 Then
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
-                    ElseIf _F8_Array(k, 1) > _SeqStartNb And _F8_Array(k, 2) < _SeqStopNb Then
+                    ElseIf k <= _counterF8Action And _F8_Array(k, 1) >= _SeqStartNb And _F8_Array(k, 2) <= _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F8_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_F8_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F8_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_F8_Array(k, 2), "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F8_Array(k, 1) > _SeqStartNb And _F8_Array(k, 1) < _SeqStopNb And _F8_Array(k, 2) > _SeqStopNb Then
+                    ElseIf _F8_Array(k, 1) >= _SeqStartNb And _F8_Array(k, 1) < _SeqStopNb And _F8_Array(k, 2) > _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F8_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F8_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_SeqStopNb, "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F8_Array(k, 1) < _SeqStartNb And _F8_Array(k, 2) < _SeqStopNb And _F8_Array(k, 2) > _SeqStartNb Then
+                    ElseIf _F8_Array(k, 1) < _SeqStartNb And _F8_Array(k, 2) <= _SeqStopNb And _F8_Array(k, 2) > _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_SeqStartNb, "HH:mm:ss") & ";" & TimeFct(_F8_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -617,12 +632,14 @@ Partial Public Class ODRec
                         TmpStringLine = TmpStringLine & " -- This record is out of sequence -- ; -- This record is out of sequence --;"
                     End If
                 ElseIf TextBoxF8.Text <> "" Then
-                    If _F8_Array(k, 1) < _SeqStopNb And _F8_Array(k, 1) > _SeqStartNb Then
+                    If k <= _counterF8Action And _F8_Array(k, 1) <= _SeqStopNb And _F8_Array(k, 1) >= _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F8_Array(k, 1), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F8_Array(k, 1), "mm:ss.hhh") & ";"
                         End If
+                    Else
+                        TmpStringLine = TmpStringLine & ";"
                     End If
                 End If
 
@@ -630,7 +647,7 @@ Partial Public Class ODRec
                 If TextBoxF9.Text <> "" And CheckBoxF9.Checked = True Then
                     ' Category 9 clips times in the same way as category 1. Records outside the
                     ' session are written as two empty cells instead of the marker text.
-                    If _F9_Array(k, 1) > _SeqStartNb And _F9_Array(k, 1) < _SeqStopNb And _F9_Array(k, 2) = -1 Then
+                    If _F9_Array(k, 1) >= _SeqStartNb And _F9_Array(k, 1) < _SeqStopNb And _F9_Array(k, 2) = -1 Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F9_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -646,19 +663,19 @@ Partial Public Class ODRec
                         ' The ";;" string still makes two cells, so the column count matches the
                         ' two titles of this category.
                         TmpStringLine = TmpStringLine & ";;"
-                    ElseIf _F9_Array(k, 1) > _SeqStartNb And _F9_Array(k, 2) < _SeqStopNb Then
+                    ElseIf k <= _counterF9Action And _F9_Array(k, 1) >= _SeqStartNb And _F9_Array(k, 2) <= _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F9_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_F9_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F9_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_F9_Array(k, 2), "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F9_Array(k, 1) > _SeqStartNb And _F9_Array(k, 1) < _SeqStopNb And _F9_Array(k, 2) > _SeqStopNb Then
+                    ElseIf _F9_Array(k, 1) >= _SeqStartNb And _F9_Array(k, 1) < _SeqStopNb And _F9_Array(k, 2) > _SeqStopNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F9_Array(k, 1), "HH:mm:ss") & ";" & TimeFct(_SeqStopNb, "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F9_Array(k, 1), "mm:ss.hhh") & ";" & TimeFct(_SeqStopNb, "mm:ss.hhh") & ";"
                         End If
-                    ElseIf _F9_Array(k, 1) < _SeqStartNb And _F9_Array(k, 2) < _SeqStopNb And _F9_Array(k, 2) > _SeqStartNb Then
+                    ElseIf _F9_Array(k, 1) < _SeqStartNb And _F9_Array(k, 2) <= _SeqStopNb And _F9_Array(k, 2) > _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_SeqStartNb, "HH:mm:ss") & ";" & TimeFct(_F9_Array(k, 2), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
@@ -677,19 +694,21 @@ Partial Public Class ODRec
                     ElseIf _F9_Array(k, 1) > _SeqStopNb Then
                         TmpStringLine = TmpStringLine & ";;"
                     Else
-                        ' Times equal to a session bound, which fail every strict test above, also
-                        ' end here as two empty cells.
+                        ' A row past this category's last record also ends here as two empty
+                        ' cells when the session starts at 0.
                         TmpStringLine = TmpStringLine & ";;"
                     End If
                 ElseIf TextBoxF9.Text <> "" Then
-                    ' As with the other categories, the single-column form writes nothing when the
-                    ' start lies outside the session window.
-                    If _F9_Array(k, 1) < _SeqStopNb And _F9_Array(k, 1) > _SeqStartNb Then
+                    ' As with the other categories, the single-column form writes an empty cell
+                    ' when the start lies outside the session window.
+                    If k <= _counterF9Action And _F9_Array(k, 1) <= _SeqStopNb And _F9_Array(k, 1) >= _SeqStartNb Then
                         If TimeFrmtHH.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F9_Array(k, 1), "HH:mm:ss") & ";"
                         ElseIf TimeFrmtmm.Checked Then
                             TmpStringLine = TmpStringLine & TimeFct(_F9_Array(k, 1), "mm:ss.hhh") & ";"
                         End If
+                    Else
+                        TmpStringLine = TmpStringLine & ";"
                     End If
                 End If
 

@@ -1,8 +1,6 @@
 ''' <summary>Jobs 12 to 14: the DB file, the table file and the bitmap graph.</summary>
 Public Class SaveTests
 
-    Private Const OutOfSequence As String = " -- This record is out of sequence -- ; -- This record is out of sequence --;"
-
     ''' <summary>Marks the time sequence with Step 3's buttons.</summary>
     Private Shared Sub Sequence(form As ODRec, start As Double, [stop] As Double)
         form.AxWindowsMediaPlayer1.Ctlcontrols.currentPosition = start
@@ -28,7 +26,7 @@ Public Class SaveTests
             Sequence(form, 10, 60)
             Press(form, Keys.F1, 5, Keys.F1, 20, Keys.F2, 15, Keys.F2, 30, Keys.F2, 50)
             Assert.Equal({"Start Time:;00:10.000", "Stop Time:;01:00.000", "", "Line#;Peck;Walk [Start];Walk [Stop];",
-                          "1;00:15.000;00:30.000;", "2;00:20.000;00:50.000;01:00.000;"},
+                          "1;;00:15.000;00:30.000;", "2;00:20.000;00:50.000;01:00.000;"},
                          Saved(form.SaveTable, form.SaveFileDialog1, ".csv"))
         End Using
     End Sub
@@ -55,7 +53,17 @@ Public Class SaveTests
         Using form As ODRec = Validated(100, "A", "B", "C", "D", "E", "F", "G", "H", "I+")
             Sequence(form, 20, 60)
             Press(form, Keys.F9, 2, Keys.F9, 8, Keys.F9, 30, Keys.F9, 40)
-            Assert.Equal({"Line#;A;B;C;D;E;F;G;H;I [Start];I [Stop];", "1;;;", "2;00:30.000;00:40.000;"},
+            Assert.Equal({"Line#;A;B;C;D;E;F;G;H;I [Start];I [Stop];", "1;;;;;;;;;;;", "2;;;;;;;;;00:30.000;00:40.000;"},
+                         Saved(form.SaveTable, form.SaveFileDialog1, ".csv").Skip(3))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveTableKeepsRecordsOnTheSequenceBoundsAndAnEmptyCellForEachMissingOne()
+        Using form As ODRec = Validated(100, "Peck", "Walk+", "Rest")
+            Sequence(form, 20, 60)
+            Press(form, Keys.F1, 10, Keys.F2, 20, Keys.F2, 40, Keys.F2, 50, Keys.F2, 60, Keys.F3, 60, Keys.F1, 30)
+            Assert.Equal({"Line#;Peck;Walk [Start];Walk [Stop];Rest;", "1;;00:20.000;00:40.000;01:00.000;", "2;00:30.000;00:50.000;01:00.000;;"},
                          Saved(form.SaveTable, form.SaveFileDialog1, ".csv").Skip(3))
         End Using
     End Sub
@@ -80,6 +88,38 @@ Public Class SaveTests
                 For Each x As Integer In {148, 352}
                     Assert.Equal(Color.White.ToArgb(), graph.GetPixel(x, 100).ToArgb())
                 Next
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveBitmapDrawsPeriodsThatStartOrStopOnTheSequenceBounds()
+        Using form As ODRec = Validated(100, "Walk+", "Run+")
+            Sequence(form, 20, 60)
+            Press(form, Keys.F1, 20, Keys.F1, 40, Keys.F2, 40, Keys.F2, 60)
+            Saved(form.SaveBitmap, form.SaveFileDialog2, ".bmp")
+            Using graph As New Bitmap(form.SaveFileDialog2.FileName)
+                Assert.Equal(Color.Red.ToArgb(), graph.GetPixel(60, 70).ToArgb())
+                Assert.Equal(Color.Blue.ToArgb(), graph.GetPixel(440, 100).ToArgb())
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveBitmapMakesRoomForTheRowOfTheLastNamedBehaviour()
+        Dim model As String = TempFile(".odr")
+        IO.File.WriteAllText(model, String.Concat(Enumerable.Repeat("|0|-65536|", 8)) & "Run|0|" & Color.Lime.ToArgb())
+        Using form As ODRec = Loaded(100)
+            form.OpenFileDialog2.FileName = model
+            Answer("OK")
+            form.LoadModel.PerformClick()
+            form.ValidateBehavior.PerformClick()
+            Press(form, Keys.F9, 50)
+            Saved(form.SaveBitmap, form.SaveFileDialog2, ".bmp")
+            Using graph As New Bitmap(form.SaveFileDialog2.FileName)
+                ' F9's row is the ninth, at y 290 to 320, above the axis.
+                Assert.Equal(New Size(500, 370), graph.Size)
+                Assert.Equal(Color.Lime.ToArgb(), graph.GetPixel(250, 310).ToArgb())
             End Using
         End Using
     End Sub
