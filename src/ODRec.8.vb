@@ -169,13 +169,14 @@ Partial Public Class ODRec
             ' play at requested speed if paused
             cmd_play.Text = "||"
             ' The rate is applied again on every play, so the speed chosen in SpeedCB holds after
-            ' a pause or a stop. "1.5x" parses to 1.5 once the "x" is removed.
-            AxWindowsMediaPlayer1.settings.rate = CType(Replace(SpeedCB.Text, "x", ""), Double)
+            ' a pause or a stop. "1.5x" parses to 1.5 once the "x" is removed; Val reads the dot
+            ' whatever the regional decimal separator is.
+            AxWindowsMediaPlayer1.settings.rate = Val(Replace(SpeedCB.Text, "x", ""))
             AxWindowsMediaPlayer1.Ctlcontrols.play()
         Else
             ' play at requested speed if stopped
             cmd_play.Text = "||"
-            AxWindowsMediaPlayer1.settings.rate = CType(Replace(SpeedCB.Text, "x", ""), Double)
+            AxWindowsMediaPlayer1.settings.rate = Val(Replace(SpeedCB.Text, "x", ""))
             AxWindowsMediaPlayer1.Ctlcontrols.play()
         End If
     End Sub

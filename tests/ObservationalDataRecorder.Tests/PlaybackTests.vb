@@ -45,6 +45,10 @@ Public Class PlaybackTests
                 form.SpeedCB.SelectedItem = speed
                 Assert.Equal(CDbl(speed.TrimEnd("x"c)), form.AxWindowsMediaPlayer1.settings.rate)
             Next
+            ' Play applies the chosen speed again, whatever the decimal separator.
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
+            form.cmd_play.PerformClick()
+            Assert.Equal(0.5, form.AxWindowsMediaPlayer1.settings.rate)
         End Using
     End Sub
 
