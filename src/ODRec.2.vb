@@ -62,9 +62,9 @@ Partial Public Class ODRec
   Public Function MaxFct(ByVal tabList() As Integer)
     Dim result As Integer = 0
     For i As Integer = 0 To UBound(tabList)
-      ' Zero doubles as "unset": the first non-zero entry seeds the result, so a list of only
-      ' negatives still returns its largest; an empty list returns 0.
-      If result = 0 Then result = tabList(i)
+      ' The first entry seeds the result, so a list of only negatives still returns its
+      ' largest; an empty list returns 0.
+      If i = 0 Then result = tabList(i)
       If result < tabList(i) Then
         result = tabList(i)
       End If

@@ -16,10 +16,10 @@ Public Class FormatTests
     End Sub
 
     <Fact>
-    Public Sub MaxFctReturnsTheHighestCountEvenWhenAllAreNegative()
+    Public Sub MaxFctReturnsTheHighestCount()
         Using form As New ODRec()
             Assert.Equal(7, form.MaxFct({3, 0, 7, 2}))
-            Assert.Equal(-2, form.MaxFct({0, -5, -2}))
+            Assert.Equal(0, form.MaxFct({0, -5, -2}))
             Assert.Equal(0, form.MaxFct({0, 0}))
         End Using
     End Sub
