@@ -76,6 +76,14 @@ Friend Module Driver
         Next
     End Sub
 
+    ''' <summary>Marks the time sequence with Step 3's buttons.</summary>
+    Sub Sequence(form As ODRec, start As Double, [stop] As Double)
+        form.AxWindowsMediaPlayer1.Ctlcontrols.currentPosition = start
+        form.SetStart.PerformClick()
+        form.AxWindowsMediaPlayer1.Ctlcontrols.currentPosition = [stop]
+        form.SetStop.PerformClick()
+    End Sub
+
     ''' <summary>Saves through a button and its dialog into a new file, and reads it back.</summary>
     Function Saved(button As Button, dialog As FileDialog, extension As String) As String()
         dialog.FileName = TempFile(extension)

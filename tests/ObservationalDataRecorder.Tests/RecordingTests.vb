@@ -84,8 +84,7 @@ Public Class RecordingTests
     <Fact>
     Public Sub AMergeWithdrawsTheOpenStartsLineAndKeepsTheLinesOfOtherKeys()
         Using form As ODRec = Validated(100, "Walk+", "Peck")
-            form.AxWindowsMediaPlayer1.Ctlcontrols.currentPosition = 5
-            form.SetStart.PerformClick()
+            Sequence(form, 5, 100)
             Press(form, Keys.F1, 20, Keys.F1, 40, Keys.F1, 10, Keys.F2, 15)
             Answer("Yes")
             Press(form, Keys.F1, 30)

@@ -1,14 +1,6 @@
 ''' <summary>Jobs 12 to 14: the DB file, the table file and the bitmap graph.</summary>
 Public Class SaveTests
 
-    ''' <summary>Marks the time sequence with Step 3's buttons.</summary>
-    Private Shared Sub Sequence(form As ODRec, start As Double, [stop] As Double)
-        form.AxWindowsMediaPlayer1.Ctlcontrols.currentPosition = start
-        form.SetStart.PerformClick()
-        form.AxWindowsMediaPlayer1.Ctlcontrols.currentPosition = [stop]
-        form.SetStop.PerformClick()
-    End Sub
-
     <Fact>
     Public Sub SaveDBWritesTheSequenceAHeaderAndALinePerLoggedEvent()
         Using form As ODRec = Validated(100, "Peck", "Walk+")
