@@ -9,8 +9,11 @@ Imports System.Reflection
 ''' </summary>
 Friend Module Driver
 
+    ''' <summary>A new file in a folder of its own, so a file dialog opened on it lists no other.</summary>
     Function TempFile(extension As String) As String
-        Return Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & extension)
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+        Directory.CreateDirectory(folder)
+        Return Path.Combine(folder, "file" & extension)
     End Function
 
     ''' <summary>A silent WAV of the given length (8 kHz, 8-bit, mono).</summary>
@@ -99,7 +102,7 @@ Friend Module Driver
     ''' </summary>
     Function Answer(button As String) As Func(Of String)
         Dim seen As String = Nothing
-        Dim owner As Form = Application.OpenForms(Application.OpenForms.Count - 1)
+        Dim owner As ODRec = Application.OpenForms.OfType(Of ODRec)().Last()
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
