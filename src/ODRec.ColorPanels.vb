@@ -5,7 +5,7 @@ Partial Public Class ODRec
     ''' All nine handlers follow these same steps for their own panel, so a change to one belongs in
     ''' all nine.
     ''' </summary>
-    Private Sub Panel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF1.Click
+    Private Sub PanelF1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF1.Click
         ' ShowDialog is modal and returns only once the picker closes, so Color is read after the
         ' user has finished choosing.
         Dim result As DialogResult = ColorDialog1.ShowDialog()
@@ -18,56 +18,56 @@ Partial Public Class ODRec
     End Sub
 
 
-    Private Sub Panel2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF2.Click
+    Private Sub PanelF2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF2.Click
         Dim result As DialogResult = ColorDialog1.ShowDialog()
         If result = Windows.Forms.DialogResult.OK Then
             Me.PanelF2.BackColor = Me.ColorDialog1.Color
         End If
     End Sub
 
-    Private Sub Panel3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF3.Click
+    Private Sub PanelF3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF3.Click
         Dim result As DialogResult = ColorDialog1.ShowDialog()
         If result = Windows.Forms.DialogResult.OK Then
             Me.PanelF3.BackColor = Me.ColorDialog1.Color
         End If
     End Sub
 
-    Private Sub Panel4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF4.Click
+    Private Sub PanelF4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF4.Click
         Dim result As DialogResult = ColorDialog1.ShowDialog()
         If result = Windows.Forms.DialogResult.OK Then
             Me.PanelF4.BackColor = Me.ColorDialog1.Color
         End If
     End Sub
 
-    Private Sub Panel5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF5.Click
+    Private Sub PanelF5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF5.Click
         Dim result As DialogResult = ColorDialog1.ShowDialog()
         If result = Windows.Forms.DialogResult.OK Then
             Me.PanelF5.BackColor = Me.ColorDialog1.Color
         End If
     End Sub
 
-    Private Sub Panel6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF6.Click
+    Private Sub PanelF6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF6.Click
         Dim result As DialogResult = ColorDialog1.ShowDialog()
         If result = Windows.Forms.DialogResult.OK Then
             Me.PanelF6.BackColor = Me.ColorDialog1.Color
         End If
     End Sub
 
-    Private Sub Panel7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF7.Click
+    Private Sub PanelF7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF7.Click
         Dim result As DialogResult = ColorDialog1.ShowDialog()
         If result = Windows.Forms.DialogResult.OK Then
             Me.PanelF7.BackColor = Me.ColorDialog1.Color
         End If
     End Sub
 
-    Private Sub Panel8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF8.Click
+    Private Sub PanelF8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF8.Click
         Dim result As DialogResult = ColorDialog1.ShowDialog()
         If result = Windows.Forms.DialogResult.OK Then
             Me.PanelF8.BackColor = Me.ColorDialog1.Color
         End If
     End Sub
 
-    Private Sub Panel9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF9.Click
+    Private Sub PanelF9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelF9.Click
         Dim result As DialogResult = ColorDialog1.ShowDialog()
         If result = Windows.Forms.DialogResult.OK Then
             Me.PanelF9.BackColor = Me.ColorDialog1.Color

@@ -73,14 +73,14 @@ Partial Public Class ODRec
         Dim CurDur As Decimal = CType(AxWindowsMediaPlayer1.currentMedia.duration, Decimal)
         Dim CurDurTxt As String = AxWindowsMediaPlayer1.currentMedia.durationString
         ' Calcul des Xx de secondes
-        Dim TimeCentsOfSec As String = CStr(Int((CurrentPo - Int(CurrentPo)) * 1000))
-        Dim LengthCentsOfSec As String = CStr(Int((CurDur - Int(CurDur)) * 1000))
+        Dim TimeMsOfSec As String = CStr(Int((CurrentPo - Int(CurrentPo)) * 1000))
+        Dim LengthMsOfSec As String = CStr(Int((CurDur - Int(CurDur)) * 1000))
         ' Ajout éventuel de 0 devant la valeur
-        If Len(TimeCentsOfSec) = 1 Then
-            TimeCentsOfSec = "00" & TimeCentsOfSec
+        If Len(TimeMsOfSec) = 1 Then
+            TimeMsOfSec = "00" & TimeMsOfSec
         End If
-        If Len(TimeCentsOfSec) = 2 Then
-            TimeCentsOfSec = "0" & TimeCentsOfSec
+        If Len(TimeMsOfSec) = 2 Then
+            TimeMsOfSec = "0" & TimeMsOfSec
         End If
         ' Temps actuel -> heures:minutes:secondes
         If Len(CurrentPoTxt) = 5 Then
@@ -91,11 +91,11 @@ Partial Public Class ODRec
             CurrentPoTxt = "00:00:00"
         End If
         ' Temps général -> heures:minutes:secondes
-        If Len(LengthCentsOfSec) = 1 Then
-            LengthCentsOfSec = "00" & LengthCentsOfSec
+        If Len(LengthMsOfSec) = 1 Then
+            LengthMsOfSec = "00" & LengthMsOfSec
         End If
-        If Len(LengthCentsOfSec) = 2 Then
-            LengthCentsOfSec = "0" & LengthCentsOfSec
+        If Len(LengthMsOfSec) = 2 Then
+            LengthMsOfSec = "0" & LengthMsOfSec
         End If
         If Len(CurDurTxt) = 5 Then
             CurDurTxt = "00:" & CurDurTxt
@@ -107,7 +107,7 @@ Partial Public Class ODRec
         TrackBarPlay.Maximum = CType((CurDur * 100), Integer)
         TrackBarPlay.Value = CType((CurrentPo * 100), Integer)
 
-        CurTime.Text = CurrentPoTxt & "." & TimeCentsOfSec & " / " & CurDurTxt & "." & LengthCentsOfSec
+        CurTime.Text = CurrentPoTxt & "." & TimeMsOfSec & " / " & CurDurTxt & "." & LengthMsOfSec
         ' A stop point of zero means no sequence has been marked yet, so the whole media, from 0
         ' to its duration, becomes the default. Once the duration is non-zero, this block does not
         ' run again on later ticks.

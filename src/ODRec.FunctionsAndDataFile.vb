@@ -75,7 +75,7 @@ Partial Public Class ODRec
 #End Region
 #Region "Save Data to file"
   '-------------------------------------------------------------------------------- 
-  ' Save the current model
+  ' Save the logged events (DB file)
   '--------------------------------------------------------------------------------
   Private Sub SaveDataFile_Click(ByVal sender As System.Object, _
                              ByVal e As System.EventArgs) Handles SaveDB.Click

@@ -32,14 +32,14 @@ Partial Public Class ODRec
     ''' Locks the behaviour list and switches the form from setup to coding.
     ''' </summary>
     Private Sub ValidateBehavior_Click(sender As System.Object, e As System.EventArgs) Handles ValidateBehavior.Click
-        Dim F1 As Int16
+        Dim i As Int16
         Dim TextBoxCollection() As TextBox = {TextBoxF1, TextBoxF2, TextBoxF3, TextBoxF4, TextBoxF5, TextBoxF6, TextBoxF7, TextBoxF8, TextBoxF9}
         Dim CheckBoxCollection() As CheckBox = {CheckBoxF1, CheckBoxF2, CheckBoxF3, CheckBoxF4, CheckBoxF5, CheckBoxF6, CheckBoxF7, CheckBoxF8, CheckBoxF9}
         ' Text boxes and check boxes are paired by index, so both arrays must list the fields in
         ' the same order and be the same length.
-        For F1 = 0 To TextBoxCollection.Length - 1
-            TextBoxCollection(F1).Enabled = False
-            CheckBoxCollection(F1).Enabled = False
+        For i = 0 To TextBoxCollection.Length - 1
+            TextBoxCollection(i).Enabled = False
+            CheckBoxCollection(i).Enabled = False
         Next
         ValidateBehavior.Enabled = False
         cmd_prev.Enabled = True

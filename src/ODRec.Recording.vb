@@ -4,7 +4,7 @@ Imports WMPLib
 Partial Public Class ODRec
     Inherits System.Windows.Forms.Form
 
-    Private Sub Form1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub ODRec_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Keys are ignored while OpenFileDialog1 holds no file name.
         If OpenFileDialog1.FileName = "" Then
             Exit Sub
