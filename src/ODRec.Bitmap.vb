@@ -72,15 +72,15 @@ Partial Public Class ODRec
 
 			' Label x positions sit slightly left of their tick so that the text lands roughly
 			' centred on it.
-			g.DrawString("0%", New Font("Arial", CSng(10)), Brushes.Black, CSng(40 + 5), CSng((YOffSet + wGraph * count) + 5))
-			g.DrawString("25%", New Font("Arial", CSng(10)), Brushes.Black, CSng(140), CSng((YOffSet + wGraph * count) + 5))
-			g.DrawString("50%", New Font("Arial", CSng(10)), Brushes.Black, CSng(240), CSng((YOffSet + wGraph * count) + 5))
-			g.DrawString("75%", New Font("Arial", CSng(10)), Brushes.Black, CSng(340), CSng((YOffSet + wGraph * count) + 5))
-			g.DrawString("100%", New Font("Arial", CSng(10)), Brushes.Black, CSng(435), CSng((YOffSet + wGraph * count) + 5))
+			g.DrawString("0%", New Font("Arial", 10), Brushes.Black, 40 + 5, (YOffSet + wGraph * count) + 5)
+			g.DrawString("25%", New Font("Arial", 10), Brushes.Black, 140, (YOffSet + wGraph * count) + 5)
+			g.DrawString("50%", New Font("Arial", 10), Brushes.Black, 240, (YOffSet + wGraph * count) + 5)
+			g.DrawString("75%", New Font("Arial", 10), Brushes.Black, 340, (YOffSet + wGraph * count) + 5)
+			g.DrawString("100%", New Font("Arial", 10), Brushes.Black, 435, (YOffSet + wGraph * count) + 5)
 
 			' The axis title goes 20 pixels below the percentage labels. That space is part of the
 			' bottom 50 pixel margin.
-			g.DrawString("Normalized sequence duration", New Font("Arial", CSng(10)), Brushes.Black, CSng(165), CSng((YOffSet + wGraph * count) + 5 + 20))
+			g.DrawString("Normalized sequence duration", New Font("Arial", 10), Brushes.Black, 165, (YOffSet + wGraph * count) + 5 + 20)
 
 			' Draw F1 Behavior
 			If Me.TextBoxF1.Text <> "" Then
@@ -89,7 +89,7 @@ Partial Public Class ODRec
 				BrushF1 = New SolidBrush(PanelF1.BackColor)
                 ' The name is drawn at the top of the row. Bars are drawn 15 pixels lower and are
                 ' 10 pixels tall, so both fit inside the 30 pixel row.
-                g.DrawString(Me.TextBoxF1.Text & ":", New Font("Arial", CSng(10)), Brushes.Black, CSng(52), CSng(YOffSet))
+                g.DrawString(Me.TextBoxF1.Text & ":", New Font("Arial", 10), Brushes.Black, 52, YOffSet)
 
                 ' Events are read from index 1 up to _counterF1Action. If the counter is 0, the
                 ' loop body never runs and only the label appears. Column 1 holds the event start.
@@ -161,7 +161,7 @@ Partial Public Class ODRec
                 ' Each behaviour's row is placed by its slot number, so F2 always sits wGraph
                 ' below F1's row, whether or not F1 has a name. The same event rules as F1 apply
                 ' here with the F2 data.
-                g.DrawString(Me.TextBoxF2.Text & ":", New Font("Arial", CSng(10)), Brushes.Black, CSng(52), CSng(wGraph + YOffSet))
+                g.DrawString(Me.TextBoxF2.Text & ":", New Font("Arial", 10), Brushes.Black, 52, wGraph + YOffSet)
                 For Counter = 1 To _counterF2Action
                     If CheckBoxF2.Checked Then
                         If _F2_Array(Counter, 1) >= _SeqStartNb And _F2_Array(Counter, 2) = -1 Then
@@ -201,7 +201,7 @@ Partial Public Class ODRec
             If Me.TextBoxF3.Text <> "" Then
                 BrushF3 = New SolidBrush(PanelF3.BackColor)
                 ' The third slot is two rows down, at 2 * wGraph + YOffSet.
-                g.DrawString(Me.TextBoxF3.Text & ":", New Font("Arial", CSng(10)), Brushes.Black, CSng(52), CSng(2 * wGraph + YOffSet))
+                g.DrawString(Me.TextBoxF3.Text & ":", New Font("Arial", 10), Brushes.Black, 52, 2 * wGraph + YOffSet)
 
                 For Counter = 1 To _counterF3Action
                     If CheckBoxF3.Checked Then
@@ -241,7 +241,7 @@ Partial Public Class ODRec
 			'Draw FB4 Behavior
             If Me.TextBoxF4.Text <> "" Then
                 BrushF4 = New SolidBrush(PanelF4.BackColor)
-                g.DrawString(Me.TextBoxF4.Text & ":", New Font("Arial", CSng(10)), Brushes.Black, CSng(52), CSng(3 * wGraph + YOffSet))
+                g.DrawString(Me.TextBoxF4.Text & ":", New Font("Arial", 10), Brushes.Black, 52, 3 * wGraph + YOffSet)
 
                 For Counter = 1 To _counterF4Action
                     If CheckBoxF4.Checked Then
@@ -284,7 +284,7 @@ Partial Public Class ODRec
                 ' Each behaviour uses its own panel colour, checkbox, array and counter. Only
                 ' those and the row multiple change from block to block.
                 BrushF5 = New SolidBrush(PanelF5.BackColor)
-                g.DrawString(Me.TextBoxF5.Text & ":", New Font("Arial", CSng(10)), Brushes.Black, CSng(52), CSng(4 * wGraph + YOffSet))
+                g.DrawString(Me.TextBoxF5.Text & ":", New Font("Arial", 10), Brushes.Black, 52, 4 * wGraph + YOffSet)
 
                 For Counter = 1 To _counterF5Action
                     If CheckBoxF5.Checked Then
@@ -324,7 +324,7 @@ Partial Public Class ODRec
 			'Draw FB6 Behavior
             If Me.TextBoxF6.Text <> "" Then
                 BrushF6 = New SolidBrush(PanelF6.BackColor)
-                g.DrawString(Me.TextBoxF6.Text & ":", New Font("Arial", CSng(10)), Brushes.Black, CSng(52), CSng(5 * wGraph + YOffSet))
+                g.DrawString(Me.TextBoxF6.Text & ":", New Font("Arial", 10), Brushes.Black, 52, 5 * wGraph + YOffSet)
 
                 For Counter = 1 To _counterF6Action
                     If CheckBoxF6.Checked Then
@@ -364,7 +364,7 @@ Partial Public Class ODRec
 			'Draw FB7 Behavior
             If Me.TextBoxF7.Text <> "" Then
                 BrushF7 = New SolidBrush(PanelF7.BackColor)
-                g.DrawString(Me.TextBoxF7.Text & ":", New Font("Arial", CSng(10)), Brushes.Black, CSng(52), CSng(6 * wGraph + YOffSet))
+                g.DrawString(Me.TextBoxF7.Text & ":", New Font("Arial", 10), Brushes.Black, 52, 6 * wGraph + YOffSet)
                 For Counter = 1 To _counterF7Action
                     If CheckBoxF7.Checked Then
                         If _F7_Array(Counter, 1) >= _SeqStartNb And _F7_Array(Counter, 2) = -1 Then
@@ -403,7 +403,7 @@ Partial Public Class ODRec
 			'Draw FB8 Behavior
             If Me.TextBoxF8.Text <> "" Then
                 BrushF8 = New SolidBrush(PanelF8.BackColor)
-                g.DrawString(Me.TextBoxF8.Text & ":", New Font("Arial", CSng(10)), Brushes.Black, CSng(52), CSng(7 * wGraph + YOffSet))
+                g.DrawString(Me.TextBoxF8.Text & ":", New Font("Arial", 10), Brushes.Black, 52, 7 * wGraph + YOffSet)
 
                 For Counter = 1 To _counterF8Action
                     If CheckBoxF8.Checked Then
@@ -445,7 +445,7 @@ Partial Public Class ODRec
                 BrushF9 = New SolidBrush(PanelF9.BackColor)
                 ' The last slot is at 8 * wGraph + YOffSet = 290. With all nine named, the image
                 ' is 370 tall, so this bar spans y 305 to 315, just above the axis at 320.
-                g.DrawString(Me.TextBoxF9.Text & ":", New Font("Arial", CSng(10)), Brushes.Black, CSng(52), CSng(8 * wGraph + YOffSet))
+                g.DrawString(Me.TextBoxF9.Text & ":", New Font("Arial", 10), Brushes.Black, 52, 8 * wGraph + YOffSet)
                 For Counter = 1 To _counterF9Action
                     If CheckBoxF9.Checked Then
                         If _F9_Array(Counter, 1) >= _SeqStartNb And _F9_Array(Counter, 2) = -1 Then

@@ -9,14 +9,10 @@ Partial Public Class ODRec
         ' cannot be edited through these controls after this point.
         Dim TextBoxes() As TextBox = New TextBox() {TextBoxF1, TextBoxF2, TextBoxF3, TextBoxF4, TextBoxF5, TextBoxF6, TextBoxF7, TextBoxF8, TextBoxF9}
         Dim CheckBoxes() As CheckBox = New CheckBox() {CheckBoxF1, CheckBoxF2, CheckBoxF3, CheckBoxF4, CheckBoxF5, CheckBoxF6, CheckBoxF7, CheckBoxF8, CheckBoxF9}
-        Dim idx As Short, cur As Short
-        idx = 0
-        cur = CShort(TextBoxes.Length - 1)
-        While idx <= cur
-            TextBoxes(idx).Enabled = (False)
-            CheckBoxes(idx).Enabled = (False)
-            idx += 1S
-        End While
+        For idx As Integer = 0 To TextBoxes.Length - 1
+            TextBoxes(idx).Enabled = False
+            CheckBoxes(idx).Enabled = False
+        Next
         ' The position is kept both in seconds for calculations and as HH:mm:ss text for display.
         _SeqStartNb = CType(AxWindowsMediaPlayer1.Ctlcontrols.currentPosition, System.Decimal)
         _SeqStartTxt = AxWindowsMediaPlayer1.Ctlcontrols.currentPositionString
@@ -31,14 +27,10 @@ Partial Public Class ODRec
         ' categories.
         Dim TextBoxes() As TextBox = New TextBox() {TextBoxF1, TextBoxF2, TextBoxF3, TextBoxF4, TextBoxF5, TextBoxF6, TextBoxF7, TextBoxF8, TextBoxF9}
         Dim CheckBoxes() As CheckBox = New CheckBox() {CheckBoxF1, CheckBoxF2, CheckBoxF3, CheckBoxF4, CheckBoxF5, CheckBoxF6, CheckBoxF7, CheckBoxF8, CheckBoxF9}
-        Dim idx As Short, cur As Short
-        idx = 0
-        cur = CShort(TextBoxes.Length - 1)
-        While idx <= cur
-            TextBoxes(idx).Enabled = (False)
-            CheckBoxes(idx).Enabled = (False)
-            idx += 1S
-        End While
+        For idx As Integer = 0 To TextBoxes.Length - 1
+            TextBoxes(idx).Enabled = False
+            CheckBoxes(idx).Enabled = False
+        Next
         _SeqStopNb = CType(AxWindowsMediaPlayer1.Ctlcontrols.currentPosition, Decimal)
         _SeqStopTxt = AxWindowsMediaPlayer1.Ctlcontrols.currentPositionString
         If Len(_SeqStopTxt) = 5 Then
@@ -48,7 +40,7 @@ Partial Public Class ODRec
     End Sub
 
     Private Sub ResetButton_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles ResetButton.Click
-        _SeqStartNb = CType(0, Decimal)
+        _SeqStartNb = 0
         _SeqStartTxt = "00:00:00"
         ' Restores the default sequence covering the whole media, the same one the first tick sets
         ' up.
@@ -62,7 +54,7 @@ Partial Public Class ODRec
 
     Private Sub TrackBarPlay_Scroll(ByVal sender As System.Object, ByVal e As EventArgs) Handles TrackBarPlay.Scroll
         ' Undoes the x100 scaling applied in Timer1_Tick: Value 8350 seeks to 83.5 s.
-        AxWindowsMediaPlayer1.Ctlcontrols.currentPosition = CType(TrackBarPlay.Value / 100, Double)
+        AxWindowsMediaPlayer1.Ctlcontrols.currentPosition = TrackBarPlay.Value / 100
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As EventArgs) Handles Timer1.Tick
@@ -112,7 +104,7 @@ Partial Public Class ODRec
         ' to its duration, becomes the default. Once the duration is non-zero, this block does not
         ' run again on later ticks.
         If _SeqStopNb = 0 Then
-            _SeqStartNb = CType(0, Decimal)
+            _SeqStartNb = 0
             _SeqStartTxt = "00:00:00"
             _SeqStopNb = CType(AxWindowsMediaPlayer1.currentMedia.duration, Decimal)
             _SeqStopTxt = AxWindowsMediaPlayer1.currentMedia.durationString
@@ -187,7 +179,7 @@ Partial Public Class ODRec
             cmd_play.Text = ">"
         Else
             ' reset speed if anything else
-            AxWindowsMediaPlayer1.settings.rate = CType(1, Double)
+            AxWindowsMediaPlayer1.settings.rate = 1
             AxWindowsMediaPlayer1.Ctlcontrols.play()
             cmd_play.Text = "||"
         End If

@@ -124,13 +124,11 @@ Partial Public Class ODRec
             ' the k-th record of every category side by side, whatever their times are.
             For k = 1 To MaxFct(TmpCounters)
                 Dim TmpStringLine As String
-                Dim TmpOutLine As String
 
                 'Lines data
-                TmpStringLine = ""
                 ' TmpStringLine is reset for each row so that no cells carry over from the
                 ' previous record index.
-                TmpOutLine = ""
+                TmpStringLine = ""
 
                 'funct1' printed
                 If TextBoxF1.Text <> "" And CheckBoxF1.Checked = True Then
