@@ -1,4 +1,4 @@
-''' <summary>Jobs 8, 9 and 11: playback, the time sequence and the time format boxes.</summary>
+''' <summary>Playback, the time sequence and the time format boxes.</summary>
 Public Class PlaybackTests
 
     <Fact>

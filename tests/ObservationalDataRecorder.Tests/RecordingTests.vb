@@ -1,4 +1,4 @@
-''' <summary>Job 10: recording events with F1 to F9, its refusals and its questions.</summary>
+''' <summary>Recording events with F1 to F9, its refusals and its questions.</summary>
 Public Class RecordingTests
 
     <Fact>

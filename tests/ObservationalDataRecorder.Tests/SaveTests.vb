@@ -1,4 +1,4 @@
-''' <summary>Jobs 12 to 14: the DB file, the table file and the bitmap graph.</summary>
+''' <summary>The DB file, the table file and the bitmap graph.</summary>
 Public Class SaveTests
 
     <Fact>

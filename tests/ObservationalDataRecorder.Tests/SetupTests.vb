@@ -1,4 +1,4 @@
-''' <summary>Jobs 1 to 7: start, load media, name behaviours, colours, the model file, Validate.</summary>
+''' <summary>Start, load media, name behaviours, colours, the model file, Validate.</summary>
 Public Class SetupTests
 
     <Fact>
