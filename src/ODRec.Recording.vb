@@ -58,7 +58,7 @@ Partial Public Class ODRec
                         ' Example for this branch: with k at 10–20 s and no interval open, a press
                         ' at 15 s asks the question. Yes moves k's start to 15 s, giving 15–20 s.
                         ' Either way nothing new is logged and no counter moves.
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F1PreviousStartString & " to " & F1PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F1CurrentStopString & " as new start?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F1PreviousStartString & " to " & F1PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F1CurrentStopString & " as new start?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F1_Array(CounterF1Overlap, 1) = CurrentPosDeci
                         End If
@@ -73,7 +73,7 @@ Partial Public Class ODRec
                         ' Example for this branch: with k at 10–20 s and a start open at 5 s, a
                         ' stop at 15 s asks the question. Yes rewrites k as 5–15 s and withdraws
                         ' the open entry.
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F1PreviousStartString & " to " & F1PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to merge this to sequences and set the point " & F1CurrentStartString & " as new start and " & F1CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F1PreviousStartString & " to " & F1PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to merge this to sequences and set the point " & F1CurrentStartString & " as new start and " & F1CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F1_Array(CounterF1Overlap, 1) = _F1_Array(_counterF1Action, 1)
                             _F1_Array(CounterF1Overlap, 2) = CurrentPosDeci
@@ -110,7 +110,7 @@ Partial Public Class ODRec
                     Dim F1PreviousStopString As String = TimeFct(_F1_Array(CounterF1Overlap, 2), "HH:mm:ss.hhh")
                     Dim F1CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
 
-                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F1PreviousStartString & " to " & F1PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F1CurrentStartString & " as new start and " & F1CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F1PreviousStartString & " to " & F1PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F1CurrentStartString & " as new start and " & F1CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                     If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                         _F1_Array(CounterF1Overlap, 1) = _F1_Array(_counterF1Action, 1)
                         _F1_Array(CounterF1Overlap, 2) = CurrentPosDeci
@@ -238,7 +238,7 @@ Partial Public Class ODRec
                     ' interval inside entry k; odd means it would stop the open one.
                     If (_counterF2) Mod 2 = 0 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F2PreviousStartString & " to " & F2PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F2CurrentStopString & " as new start?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F2PreviousStartString & " to " & F2PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F2CurrentStopString & " as new start?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F2_Array(CounterF2Overlap, 1) = CurrentPosDeci
                         End If
@@ -248,7 +248,7 @@ Partial Public Class ODRec
 
                     ElseIf (_counterF2) Mod 2 = 1 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F2PreviousStartString & " to " & F2PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to merge this to sequences and set the point " & F2CurrentStartString & " as new start and " & F2CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F2PreviousStartString & " to " & F2PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to merge this to sequences and set the point " & F2CurrentStartString & " as new start and " & F2CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F2_Array(CounterF2Overlap, 1) = _F2_Array(_counterF2Action, 1)
                             _F2_Array(CounterF2Overlap, 2) = CurrentPosDeci
@@ -275,7 +275,7 @@ Partial Public Class ODRec
                     Dim F2PreviousStopString As String = TimeFct(_F2_Array(CounterF2Overlap, 2), "HH:mm:ss.hhh")
                     Dim F2CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
 
-                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F2PreviousStartString & " to " & F2PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F2CurrentStartString & " as new start and " & F2CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F2PreviousStartString & " to " & F2PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F2CurrentStartString & " as new start and " & F2CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                     If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                         _F2_Array(CounterF2Overlap, 1) = _F2_Array(_counterF2Action, 1)
                         _F2_Array(CounterF2Overlap, 2) = CurrentPosDeci
@@ -380,7 +380,7 @@ Partial Public Class ODRec
                     Dim F3CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
                     If (_counterF3) Mod 2 = 0 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F3PreviousStartString & " to " & F3PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F3CurrentStopString & " as new start?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F3PreviousStartString & " to " & F3PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F3CurrentStopString & " as new start?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F3_Array(CounterF3Overlap, 1) = CurrentPosDeci
                         End If
@@ -390,7 +390,7 @@ Partial Public Class ODRec
 
                     ElseIf (_counterF3) Mod 2 = 1 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F3PreviousStartString & " to " & F3PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to merge this to sequences and set the point " & F3CurrentStartString & " as new start and " & F3CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F3PreviousStartString & " to " & F3PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to merge this to sequences and set the point " & F3CurrentStartString & " as new start and " & F3CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F3_Array(CounterF3Overlap, 1) = _F3_Array(_counterF3Action, 1)
                             _F3_Array(CounterF3Overlap, 2) = CurrentPosDeci
@@ -417,7 +417,7 @@ Partial Public Class ODRec
                     Dim F3PreviousStopString As String = TimeFct(_F3_Array(CounterF3Overlap, 2), "HH:mm:ss.hhh")
                     Dim F3CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
 
-                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F3PreviousStartString & " to " & F3PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F3CurrentStartString & " as new start and " & F3CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F3PreviousStartString & " to " & F3PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F3CurrentStartString & " as new start and " & F3CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                     If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                         _F3_Array(CounterF3Overlap, 1) = _F3_Array(_counterF3Action, 1)
                         _F3_Array(CounterF3Overlap, 2) = CurrentPosDeci
@@ -522,7 +522,7 @@ Partial Public Class ODRec
                     Dim F4CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
                     If (_counterF4) Mod 2 = 0 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F4PreviousStartString & " to " & F4PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F4CurrentStopString & " as new start?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F4PreviousStartString & " to " & F4PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F4CurrentStopString & " as new start?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F4_Array(CounterF4Overlap, 1) = CurrentPosDeci
                         End If
@@ -532,7 +532,7 @@ Partial Public Class ODRec
 
                     ElseIf (_counterF4) Mod 2 = 1 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F4PreviousStartString & " to " & F4PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to merge this to sequences and set the point " & F4CurrentStartString & " as new start and " & F4CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F4PreviousStartString & " to " & F4PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to merge this to sequences and set the point " & F4CurrentStartString & " as new start and " & F4CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F4_Array(CounterF4Overlap, 1) = _F4_Array(_counterF4Action, 1)
                             _F4_Array(CounterF4Overlap, 2) = CurrentPosDeci
@@ -559,7 +559,7 @@ Partial Public Class ODRec
                     Dim F4PreviousStopString As String = TimeFct(_F4_Array(CounterF4Overlap, 2), "HH:mm:ss.hhh")
                     Dim F4CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
 
-                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F4PreviousStartString & " to " & F4PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F4CurrentStartString & " as new start and " & F4CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F4PreviousStartString & " to " & F4PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F4CurrentStartString & " as new start and " & F4CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                     If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                         _F4_Array(CounterF4Overlap, 1) = _F4_Array(_counterF4Action, 1)
                         _F4_Array(CounterF4Overlap, 2) = CurrentPosDeci
@@ -664,7 +664,7 @@ Partial Public Class ODRec
                     Dim F5CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
                     If (_counterF5) Mod 2 = 0 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F5PreviousStartString & " to " & F5PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F5CurrentStopString & " as new start?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F5PreviousStartString & " to " & F5PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F5CurrentStopString & " as new start?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F5_Array(CounterF5Overlap, 1) = CurrentPosDeci
                         End If
@@ -674,7 +674,7 @@ Partial Public Class ODRec
 
                     ElseIf (_counterF5) Mod 2 = 1 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F5PreviousStartString & " to " & F5PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to merge this to sequences and set the point " & F5CurrentStartString & " as new start and " & F5CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F5PreviousStartString & " to " & F5PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to merge this to sequences and set the point " & F5CurrentStartString & " as new start and " & F5CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F5_Array(CounterF5Overlap, 1) = _F5_Array(_counterF5Action, 1)
                             _F5_Array(CounterF5Overlap, 2) = CurrentPosDeci
@@ -700,7 +700,7 @@ Partial Public Class ODRec
                     Dim F5PreviousStopString As String = TimeFct(_F5_Array(CounterF5Overlap, 2), "HH:mm:ss.hhh")
                     Dim F5CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
 
-                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F5PreviousStartString & " to " & F5PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F5CurrentStartString & " as new start and " & F5CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F5PreviousStartString & " to " & F5PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F5CurrentStartString & " as new start and " & F5CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                     If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                         _F5_Array(CounterF5Overlap, 1) = _F5_Array(_counterF5Action, 1)
                         _F5_Array(CounterF5Overlap, 2) = CurrentPosDeci
@@ -805,7 +805,7 @@ Partial Public Class ODRec
                     Dim F6CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
                     If (_counterF6) Mod 2 = 0 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F6PreviousStartString & " to " & F6PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F6CurrentStopString & " as new start?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F6PreviousStartString & " to " & F6PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F6CurrentStopString & " as new start?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F6_Array(CounterF6Overlap, 1) = CurrentPosDeci
                         End If
@@ -815,7 +815,7 @@ Partial Public Class ODRec
 
                     ElseIf (_counterF6) Mod 2 = 1 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F6PreviousStartString & " to " & F6PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to merge this to sequences and set the point " & F6CurrentStartString & " as new start and " & F6CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F6PreviousStartString & " to " & F6PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to merge this to sequences and set the point " & F6CurrentStartString & " as new start and " & F6CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F6_Array(CounterF6Overlap, 1) = _F6_Array(_counterF6Action, 1)
                             _F6_Array(CounterF6Overlap, 2) = CurrentPosDeci
@@ -841,7 +841,7 @@ Partial Public Class ODRec
                     Dim F6PreviousStopString As String = TimeFct(_F6_Array(CounterF6Overlap, 2), "HH:mm:ss.hhh")
                     Dim F6CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
 
-                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F6PreviousStartString & " to " & F6PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F6CurrentStartString & " as new start and " & F6CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F6PreviousStartString & " to " & F6PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F6CurrentStartString & " as new start and " & F6CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                     If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                         _F6_Array(CounterF6Overlap, 1) = _F6_Array(_counterF6Action, 1)
                         _F6_Array(CounterF6Overlap, 2) = CurrentPosDeci
@@ -946,7 +946,7 @@ Partial Public Class ODRec
                     Dim F7CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
                     If (_counterF7) Mod 2 = 0 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F7PreviousStartString & " to " & F7PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F7CurrentStopString & " as new start?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F7PreviousStartString & " to " & F7PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F7CurrentStopString & " as new start?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F7_Array(CounterF7Overlap, 1) = CurrentPosDeci
                         End If
@@ -956,7 +956,7 @@ Partial Public Class ODRec
 
                     ElseIf (_counterF7) Mod 2 = 1 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F7PreviousStartString & " to " & F7PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to merge this to sequences and set the point " & F7CurrentStartString & " as new start and " & F7CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F7PreviousStartString & " to " & F7PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to merge this to sequences and set the point " & F7CurrentStartString & " as new start and " & F7CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
 
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F7_Array(CounterF7Overlap, 1) = _F7_Array(_counterF7Action, 1)
@@ -983,7 +983,7 @@ Partial Public Class ODRec
                     Dim F7PreviousStopString As String = TimeFct(_F7_Array(CounterF7Overlap, 2), "HH:mm:ss.hhh")
                     Dim F7CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
 
-                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F7PreviousStartString & " to " & F7PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F7CurrentStartString & " as new start and " & F7CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F7PreviousStartString & " to " & F7PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F7CurrentStartString & " as new start and " & F7CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                     If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                         _F7_Array(CounterF7Overlap, 1) = _F7_Array(_counterF7Action, 1)
                         _F7_Array(CounterF7Overlap, 2) = CurrentPosDeci
@@ -1091,7 +1091,7 @@ Partial Public Class ODRec
 
                     If _counterF8 Mod 2 = 0 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F8PreviousStartString & " to " & F8PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F8CurrentStopString & " as new start?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F8PreviousStartString & " to " & F8PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F8CurrentStopString & " as new start?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F8_Array(CounterF8Overlap, 1) = CurrentPosDeci
                         End If
@@ -1102,7 +1102,7 @@ Partial Public Class ODRec
                         ' To permit a merge of two separated captures by an Overlap problem
                     ElseIf _counterF8 Mod 2 = 1 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F8PreviousStartString & " to " & F8PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to merge this to sequences and set the point " & F8CurrentStartString & " as new start and " & F8CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F8PreviousStartString & " to " & F8PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to merge this to sequences and set the point " & F8CurrentStartString & " as new start and " & F8CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F8_Array(CounterF8Overlap, 1) = _F8_Array(_counterF8Action, 1)
                             _F8_Array(CounterF8Overlap, 2) = CurrentPosDeci
@@ -1130,7 +1130,7 @@ Partial Public Class ODRec
                     Dim F8CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
 
                     ' Overlap Previous capture if durring the new one
-                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F8PreviousStartString & " to " & F8PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F8CurrentStartString & " as new start and " & F8CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F8PreviousStartString & " to " & F8PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F8CurrentStartString & " as new start and " & F8CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                     If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                         _F8_Array(CounterF8Overlap, 1) = _F8_Array(_counterF8Action, 1)
                         _F8_Array(CounterF8Overlap, 2) = CurrentPosDeci
@@ -1245,7 +1245,7 @@ Partial Public Class ODRec
                     Dim F9CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
                     If (_counterF9) Mod 2 = 0 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F9PreviousStartString & " to " & F9PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F9CurrentStopString & " as new start?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F9PreviousStartString & " to " & F9PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F9CurrentStopString & " as new start?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F9_Array(CounterF9Overlap, 1) = CurrentPosDeci
                         End If
@@ -1255,7 +1255,7 @@ Partial Public Class ODRec
 
                     ElseIf (_counterF9) Mod 2 = 1 Then
 
-                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F9PreviousStartString & " to " & F9PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to merge this to sequences and set the point " & F9CurrentStartString & " as new start and " & F9CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                        Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F9PreviousStartString & " to " & F9PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to merge this to sequences and set the point " & F9CurrentStartString & " as new start and " & F9CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                         If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                             _F9_Array(CounterF9Overlap, 1) = _F9_Array(_counterF9Action, 1)
                             _F9_Array(CounterF9Overlap, 2) = CurrentPosDeci
@@ -1280,7 +1280,7 @@ Partial Public Class ODRec
                     Dim F9PreviousStopString As String = TimeFct(_F9_Array(CounterF9Overlap, 2), "HH:mm:ss.hhh")
                     Dim F9CurrentStopString As String = TimeFct(CurrentPosDeci, "HH:mm:ss.hhh")
 
-                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F9PreviousStartString & " to " & F9PreviousStopString & "." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Do you want to set the point " & F9CurrentStartString & " as new start and " & F9CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
+                    Dim ResultatIfOverlap As DialogResult = MsgBox("Overlap problem... The new capture you're working on overlaps with the older one set from " & F9PreviousStartString & " to " & F9PreviousStopString & "." & vbCrLf & vbCrLf & "Do you want to set the point " & F9CurrentStartString & " as new start and " & F9CurrentStopString & " as new stop?", vbQuestion + vbYesNo)
                     If ResultatIfOverlap = Windows.Forms.DialogResult.Yes Then
                         _F9_Array(CounterF9Overlap, 1) = _F9_Array(_counterF9Action, 1)
                         _F9_Array(CounterF9Overlap, 2) = CurrentPosDeci
